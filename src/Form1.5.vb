@@ -1,0 +1,537 @@
+Imports System.IO
+Imports System.Net
+Imports System.Windows.Forms.DataVisualization.Charting
+Imports System.Math
+Imports Microsoft.VisualBasic.FileIO
+Imports System.Environment
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Public Minutenvergleich() As Double
+
+    Friend WithEvents DateTimePicker3 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker2 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents minuteCompareChart As System.Windows.Forms.DataVisualization.Charting.Chart
+
+#Region "Minutenvergleich"
+
+    Private Sub MinutenvergleichAktualisieren()
+
+        If DateTimePicker1.Value <> Today.Date Or DateTimePicker2.Value <> Today.Date _
+            Or DateTimePicker3.Value <> Today.Date Then 'Abfrage, dass man keine aktuellen Werte hat. Die werden gecached, daher funktioniert sonst keine Aktualisierung zu jeder halben Stunde.
+
+            minuteCompareChart.Series.Clear()
+            With minuteCompareChart
+                .ChartAreas(0).AxisX.Title = "Zeit (Darstellbereich 00.00 bis 24.00 Uhr)"
+                .ChartAreas(0).AxisY.Title = "Aktuelle Leistung in W"
+                .Titles.Clear()
+                .Titles.Add("Vergleich verschiedener Tage")
+                .Titles(0).Font = New System.Drawing.Font("Arial", 16)
+
+                .ChartAreas(0).AxisX.Interval = 24
+                .ChartAreas(0).AxisX.Maximum = 288
+                Dim CustomLabel As CustomLabel
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "12.00"
+                CustomLabel.FromPosition = 134
+                CustomLabel.ToPosition = 154
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "08.00"
+                CustomLabel.FromPosition = 86
+                CustomLabel.ToPosition = 106
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "04.00"
+                CustomLabel.FromPosition = 38
+                CustomLabel.ToPosition = 58
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "00.00"
+                CustomLabel.FromPosition = -10
+                CustomLabel.ToPosition = 10
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "16.00"
+                CustomLabel.FromPosition = 182
+                CustomLabel.ToPosition = 212
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "20.00"
+                CustomLabel.FromPosition = 230
+                CustomLabel.ToPosition = 250
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+                CustomLabel = New CustomLabel()
+                CustomLabel.Text = "24.00"
+                CustomLabel.FromPosition = 278
+                CustomLabel.ToPosition = 298
+                .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
+            End With
+
+            Dim i As Integer 'Für Schleifen
+
+            If DateTimePicker1.Value <> Today.Date.AddDays(1) Then
+                minuteCompareChart.Series.Add("A_" & DateTimePicker1.Value.ToString)
+                minuteCompareChart.Series("A_" & DateTimePicker1.Value.ToString).ChartType = DataVisualization.Charting.SeriesChartType.Line
+                DatenfileFehlt = False
+                Minutenvergleich_PV1_EinlesenAusFile(DateTimePicker1.Value, Anlage)
+                For i = 1 To 288
+                    minuteCompareChart.Series("A_" & DateTimePicker1.Value.ToString).Points.AddY(Minutenvergleich(i) * 12)
+                    '12 da Ergebnis in kWh/5Minuten
+                Next
+                minuteCompareChart.Series("A_" & DateTimePicker1.Value.ToString).Points.Invalidate()
+            End If
+            If DateTimePicker2.Value <> Today.Date.AddDays(1) Then
+                minuteCompareChart.Series.Add("B_" & DateTimePicker2.Value.ToString)
+                minuteCompareChart.Series("B_" & DateTimePicker2.Value.ToString).ChartType = DataVisualization.Charting.SeriesChartType.Line
+                DatenfileFehlt = False
+                Minutenvergleich_PV1_EinlesenAusFile(DateTimePicker2.Value, Anlage)
+                For i = 1 To 288
+                    minuteCompareChart.Series("B_" & DateTimePicker2.Value.ToString).Points.AddY(Minutenvergleich(i) * 12)
+                    '12 da Ergebnis in kWh/5Minuten
+                Next
+                minuteCompareChart.Series("B_" & DateTimePicker2.Value.ToString).Points.Invalidate()
+            End If
+            If DateTimePicker3.Value <> Today.Date.AddDays(1) Then
+                minuteCompareChart.Series.Add("C_" & DateTimePicker3.Value.ToString)
+                minuteCompareChart.Series("C_" & DateTimePicker3.Value.ToString).ChartType = DataVisualization.Charting.SeriesChartType.Line
+                DatenfileFehlt = False
+                Minutenvergleich_PV1_EinlesenAusFile(DateTimePicker3.Value, Anlage)
+                For i = 1 To 288
+                    minuteCompareChart.Series("C_" & DateTimePicker3.Value.ToString).Points.AddY(Minutenvergleich(i) * 12)
+                    '12 da Ergebnis in kWh/5Minuten
+                Next
+                minuteCompareChart.Series("C_" & DateTimePicker3.Value.ToString).Points.Invalidate()
+            End If
+        End If
+    End Sub
+
+    Private Sub Minutenvergleich_PV1_EinlesenAusFile(ByVal Datum As Date, ByVal Anlage As Integer)
+
+        Dim Jahr, Monat, Tag As String
+        Dim PVLog As String
+        Dim PVLogFaktor As Double
+        Jahr = Datum.Year.ToString
+        Monat = Datum.Month.ToString
+        Tag = Datum.Day.ToString
+
+        Select Case Anlage
+            Case Is = 1
+                PVLog = "PVL_P_" & PV1.PVLogNummer.ToString & "_"
+                PVLogFaktor = 1 / PV1.Anlagenleistung
+            Case Is = 2
+                PVLog = "PVL_B_" & PV2.PVLogNummer.ToString & "_"
+                PVLogFaktor = 1 / PV2.Anlagenleistung
+            Case Is = 3
+                PVLog = "PVL_E_" & PV3.PVLogNummer.ToString & "_"
+                PVLogFaktor = 1 / PV3.Anlagenleistung
+            Case Else
+                PVLog = "Fehler"
+        End Select
+
+        For i As Integer = 0 To 288
+            Minutenvergleich(i) = 0
+        Next
+
+        If System.IO.File.Exists(saveLocation.Text + PVLog + Jahr + "_" + Monat + "_" + Tag + "_min.txt") Then
+            Using parser As New TextFieldParser(saveLocation.Text + PVLog + Jahr + "_" + Monat + "_" + Tag + "_min.txt")
+                parser.TextFieldType = FieldType.Delimited
+                parser.SetDelimiters(";")
+                Dim currentRow As String()
+                Dim i As Integer
+
+                'Loop through all fields in the file. 
+                'If any lines are corrupt, report an error and continue parsing. 
+                For i = 1 To 4
+                    Try
+                        currentRow = parser.ReadFields()
+                    Catch ex As MalformedLineException
+                        MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                    End Try
+                Next
+
+                i = 1
+                While Not parser.EndOfData
+
+                    Try
+                        currentRow = parser.ReadFields()
+                        If Val(currentRow(0)) > 0 Then
+                            If currentRow(5) <> "" Then
+                                Minutenvergleich(i) = CDbl(currentRow(5)) * PVLogFaktor
+                            Else 'Es ist kein Wert im File vorhanden (mehrere Möglichkeiten:
+                                Minutenvergleich(i) = 0 '0 Leistung beziehungsweise einfach fehlender Wert. 
+                            End If
+                        End If
+
+                        i = i + 1
+                    Catch ex As MalformedLineException
+                        MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                    End Try
+
+                End While
+            End Using
+            Datenkorrektur()
+        Else
+            DatenfileFehlt = True
+        End If
+
+    End Sub
+
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        minuteCompareChart.Series.Clear()
+        MinutenvergleichAktualisieren()
+    End Sub
+
+#End Region
+
+#Region "Stream und Datenfile Allgmein"
+
+    Private Function getStreamFromURL(ByVal url As String, ByRef Fehler As Boolean) As StreamReader 'Reading data from a url
+
+        Dim request As WebRequest = WebRequest.Create(url)
+        request.Timeout = 5000
+
+        Try
+            Dim reader As New StreamReader(request.GetResponse.GetResponseStream)
+            Fehler = False
+            Return reader
+        Catch ex As Exception
+            MessageBox.Show("URL Kann nicht gelesen werden, Abbruch: " & url)
+            Fehler = True
+            Exit Function
+
+        End Try
+
+    End Function
+
+    Private Function getStreamFromFile(ByVal file As String) As StreamReader
+        'Opens the file and returns its stream
+
+        Try
+            Dim reader As New StreamReader(file)
+            Return reader
+        Catch ex As Exception
+            MessageBox.Show("File Kann nicht gelesen werden, Abbruch: " & file) 'Inforamtion für den Benutzer 
+            Exit Function
+        End Try
+
+    End Function
+
+    Private Function getStringFromURL(ByVal url As String, ByRef Fehler As Boolean) As String
+        'Directly read a url to a string
+        Return getStreamFromURL(url, Fehler).ReadToEnd 'Benötigt eine ganze Weile
+
+    End Function
+
+    Private Function readFileToArray(ByVal filename As String, ByVal length As Integer, ByVal counterfield As Integer, ByVal valuefield As Integer) As Double()
+
+        'Reads a value file into a double array
+        'Assumes that :
+        '    The Counter is at "counterfield" and numerical (if counterfield = -1 then all lines are counted. Not recommended)
+        '    The value is at "valuefield" and numerical
+        'filename: the name of the file
+        'length: length of this array (last value of the counter)
+        'counterfield: column with the counter value
+        'valuefield: column with the needed value
+
+        ReDim readFileToArray(length)
+        If System.IO.File.Exists(saveLocation.Text + filename) Then
+
+            filename = saveLocation.Text + filename
+            Dim lines() As String = IO.File.ReadAllLines(filename)
+            Dim counter As Integer = 0
+            Dim cut() As String
+            Dim temp As String 'not needed, but can be easy used for debugging
+            If counterfield = -1 Then
+                'Startwert aus der sechsten Zeile: Stunde im 4. Eintrag (*12) und Minute im 5. Eintrag (/5)
+                temp = lines(5)
+                cut = temp.Replace(" ", "").Split(";")
+                counter = Val(cut(3)) * 12 + Val(cut(4)) / 5 '5min
+            End If
+
+            'fill the array with zeros
+            For i As Integer = 0 To length
+                readFileToArray(i) = 0
+            Next
+
+            'now set the values from the file
+            For Each line As String In lines
+                temp = line
+                cut = temp.Replace(" ", "").Split(";")
+                If counterfield = -1 Then
+                    'Einfach das hier immer rechnen. 5 Minuten Erhöhen
+
+                    counter = counter + 1
+                Else
+                    counter = CInt(Val(cut(counterfield)))
+                End If
+                If cut.Length < valuefield + 1 Then 'Es kann auch leere Zeilen geben.
+                    'nothing
+                ElseIf cut(valuefield) = "" Then
+                    'nothing
+                ElseIf cut(valuefield) = "EinspeisunginkWh" Then 'Headerzeile, die brauch ich nicht
+                    'nothing
+
+                Else
+                    If counter > 0 Then
+                        readFileToArray(counter) = CDbl(cut(valuefield))
+                    End If
+                End If
+            Next
+        Else
+
+            readFileToArray(0) = 999999
+
+        End If
+
+    End Function
+
+    Private Function readMinFileToArray(ByVal filename As String, ByVal length As Integer, ByVal counterfield As Integer, ByVal valuefield As Integer) As Double()
+
+        'Reads a value file into a double array
+        'Assumes that :
+        '    The Counter is at "counterfield" and numerical (if counterfield = -1 then all lines are counted. Not recommended)
+        '    The value is at "valuefield" and numerical
+        'filename: the name of the file
+        'length: length of this array (last value of the counter)
+        'counterfield: column with the counter value
+        'valuefield: column with the needed value
+
+        ReDim readMinFileToArray(length)
+        If System.IO.File.Exists(saveLocation.Text + filename) Then
+
+            filename = saveLocation.Text + filename
+            Dim lines() As String = IO.File.ReadAllLines(filename)
+            Dim counter As Integer = 0
+            Dim cut() As String
+            Dim temp As String 'not needed, but can be easy used for debugging
+            If counterfield = -1 Then
+                counter = -5 '5min
+            End If
+
+            'fill the array with zeros
+            For i As Integer = 0 To length
+                readMinFileToArray(i) = 0
+            Next
+
+            'now set the values from the file
+            For Each line As String In lines
+                temp = line
+                cut = temp.Replace(" ", "").Split(";")
+                If counterfield = -1 Then
+                    'Einfach das hier immer rechnen. 5 Minuten Erhöhen
+
+                    counter = counter + 1
+                Else
+                    counter = CInt(Val(cut(counterfield)))
+                End If
+                If cut.Length < valuefield + 1 Then 'Es kann auch leere Zeilen geben.
+                    'nothing
+                ElseIf cut(valuefield) = "" Then
+                    'nothing
+                ElseIf cut(valuefield) = "EinspeisunginkWh" Then 'Headerzeile, die brauch ich nicht
+                    'nothing
+
+                Else
+                    If counter > 0 Then
+                        readMinFileToArray(counter) = CDbl(cut(valuefield))
+                    End If
+                End If
+            Next
+        Else
+
+            readMinFileToArray(0) = 999999
+
+        End If
+
+    End Function
+
+#End Region
+
+#Region "PV-LOG Crawler"
+
+    Private Sub getFromPVLog(ByVal pvlID As Integer, ByVal pcID As Integer)
+
+        'This sub gets the data from http://www.pv-log.com/
+
+        Dim Fehler As Boolean 'Wenn was nicht geht
+
+        Dim reader As StreamReader = getStreamFromURL("http://www.pv-log.com/Anlage/" & pvlID & ".php?File=days_hist.js", Fehler) 'Get the data from the web-page
+        If Fehler Then Exit Sub
+        Daten = "" 'Data: Clear the value from the last run
+
+        Dim TagesausgabeList As New List(Of String) 'Die einzelnen Zeilen aus dem Data-File in eine Liste haun
+
+        While Not reader.EndOfStream
+            'Add every line (datapoint) to the list
+            TagesausgabeList.Add(reader.ReadLine.Replace("da[dx++]=""", "").Replace("""", ""))
+        End While
+
+        TagesausgabeList.Reverse() 'Inhalt umdrehen, sodas wir vorne anfangen
+
+        Dim CurrentLine, CurrentEntry() As String 'Current Line: Aktuell gelesene Zeile; CurrentEntry: Aufgespaltene Daten
+        Dim VideoName As String
+
+        Dim Monatserträge(13) As Double
+        Dim VerstrichelerTag As Integer
+
+        For VerstrichelerTag = 1 To 12
+            Monatserträge(VerstrichelerTag) = 0
+        Next
+
+        For Each CurrentLine In TagesausgabeList
+            'Fileheader schreiben (erste Zeile im File, einmal pro Monat)
+
+            CurrentEntry = CurrentLine.Split({";"c, "."c, "|"c})
+
+            VideoName = "PVL_" & pcID & "_" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
+            Dim FileName As String = saveLocation.Text & VideoName
+            Dim xElement As XElement = <a><![CDATA[Home
+Solaranlage
+--------------------------------------------------------------------------------------------------------
+Tag; Monat; Jahr; Einspeisung in kWh
+ 
+]]></a>
+            File.WriteAllText(FileName, xElement.Value)
+
+        Next
+
+        For Each CurrentLine In TagesausgabeList
+            CurrentEntry = CurrentLine.Split({";"c, "."c, "|"c})
+            'CurrentEntry: 0 = Tag; 1 = Monat; 2 = Jahr; 3 = Einspeisung
+            'For every line (d.h. data point) write a datapoint in a file
+
+            'Dateiname: PVL_pcID_Jahr_Monat_0_t.txt (Jahr in CurrentEntry(2))
+            VideoName = "PVL_" & pcID & "_" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
+            CurrentEntry(3) = (CInt(CurrentEntry(3)) / 1000).ToString
+            File.AppendAllText(saveLocation.Text & VideoName, String.Join("; ", CurrentEntry) & Environment.NewLine) 'Geht recht easy
+
+        Next
+
+    End Sub
+
+#End Region
+
+#Region "FreeSol Crawler"
+
+    Private Sub getFromFreeSol(ByVal FreeSolURL As String, ByVal pcID As Integer, ByVal TageswerteBerechnen As Boolean)
+
+        'Getting Data from FreeSol.org
+
+        Try
+            Dim Fehler As Boolean
+            Dim reader As StreamReader = getStreamFromURL(FreeSolURL, Fehler) 'Get the data from the web-page
+            Daten = "" 'Data: Clear the value from the last run
+
+            Dim CurrentEntry() As String 'CurrentEntry: Aufgespaltene Daten
+            Dim Line2f As String 'Zeile aus der Liste
+            Dim Line3f As String 'Name des Datenfiles
+            Dim i, VerstrichelerTag As Integer 'Loop-Counter
+            Dim FSAnlage As Solaranlage
+
+            Dim TagesausgabeList As New List(Of String) 'Die einzelnen Zeilen aus dem Data-File in eine Liste haun
+
+            While Not reader.EndOfStream
+                'Add every line (datapoint) to the list
+                TagesausgabeList.Add(reader.ReadLine.Replace("da[dx++]=""", "").Replace("""", ""))
+            End While
+            TagesausgabeList.Reverse() 'Inhalt umdrehen, sodas wir vorne anfangen
+
+            If TageswerteBerechnen Then
+                Dim Korrektur(TagesausgabeList.Count, 3) As String 'Einspeisung: 2
+
+                For i = 0 To TagesausgabeList.Count - 1 'Inhalte kopieren.
+                    CurrentEntry = TagesausgabeList(i).Split({";"c})
+                    Korrektur(i, 1) = CurrentEntry(0)
+                    Korrektur(i, 2) = CurrentEntry(1)
+                Next
+
+                For i = 0 To TagesausgabeList.Count - 1 'negative Werte auf 0
+                    If Val(Korrektur(i, 2)) > Val(Korrektur(i + 1, 2)) Then
+                        Korrektur(i + 1, 2) = 0
+                    End If
+                Next
+
+                For i = 0 To TagesausgabeList.Count - 2 'Generell Differenzen rechnen:
+                    If Val(Korrektur(i, 2)) > 0 And Val(Korrektur(i + 1, 2)) > 0 Then
+                        '^Damit alle Daten nach dem Aktivierungsdatum und keine mit Protokollierungsabbruch:
+                        Korrektur(i + 1, 3) = ((Val(Korrektur(i + 1, 2)) - Val(Korrektur(i, 2))) / 10).ToString
+                        TagesausgabeList(i) = Korrektur(i, 1) & ";" & Korrektur(i + 1, 3)
+                    Else
+                        TagesausgabeList(i) = Korrektur(i, 1) & ";" & "0"
+                    End If
+                Next
+                TagesausgabeList(TagesausgabeList.Count - 1) = Korrektur(TagesausgabeList.Count - 1, 1) & ";" & "0" 'letzten Wert 0 schreiben
+            End If
+
+            Dim FileEnde As String
+            'Es wird ein File pro Monat geschrieben
+            FileEnde = "_" & yearBox.Text.ToString & "_" & monthBox.Text.ToString & "_0_t.txt"
+
+            DatenfileFehlt = True
+
+            'Daten von F2 einlesen:
+            ReDim FSAnlage.Tagesertrag(31)
+
+            For VerstrichelerTag = 1 To 31 'Vorlöschen
+                FSAnlage.Tagesertrag(VerstrichelerTag) = 0
+            Next
+
+            FSAnlage.Tagesertrag = readFileToArray("FS_" & pcID & FileEnde, 32, 0, 3)
+
+            'Datenfile2 Schreiben:
+            For Each Line2f In TagesausgabeList
+                CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
+
+                'Nur in den Monat schreiben
+                If Val(CurrentEntry(1)) = Val(monthBox.Text) And Val(CurrentEntry(2)) + 2000 = Val(yearBox.Text) Then
+                    'Datenfile2-Name:
+                    Line3f = "FS_" & pcID & "_20" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
+                    Dim FileName As String = saveLocation.Text & Line3f
+                    Dim xElement As XElement = <a><![CDATA[Home
+Solaranlage
+--------------------------------------------------------------------------------------------------------
+Tag; Monat; Jahr; Einspeisung in kWh
+ 
+]]></a>
+                    File.WriteAllText(FileName, xElement.Value)
+                End If
+
+            Next
+
+            'Tageserträge des Monats übernehmen
+            For Each Line2f In TagesausgabeList
+                CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
+                'CurrentEntry: 0 = Tag; 1 = Monat; 2 = Jahr; 3 = Einspeisung
+
+                'Nur in den Monat schreiben
+                If Val(CurrentEntry(1)) = Val(monthBox.Text) And Val(CurrentEntry(2)) + 2000 = Val(yearBox.Text) Then
+                    'Datenbeginn: Wenn der Datequelle Müll ist, ignorieren!
+                    If CInt(CurrentEntry(3)) > 0 Then FSAnlage.Tagesertrag(CInt(Val(CurrentEntry(0)))) = CInt(CurrentEntry(3)) / 1000
+                End If
+
+            Next
+
+            'Daten in CSV-Tagesdatenfile2 schreiben
+            Dim tempfile(4) As String
+            For i = 1 To Date.DaysInMonth(CInt(Val(yearBox.Text)), CInt(Val(monthBox.Text)))
+                'Datenfile2-Name:
+                Line3f = "FS_" & pcID & "_" & CInt(Val(yearBox.Text)) & "_" & CInt(Val(monthBox.Text)) & "_0_t.txt"
+                tempfile(0) = i.ToString
+                tempfile(1) = monthBox.Text
+                tempfile(2) = yearBox.Text
+                tempfile(3) = FSAnlage.Tagesertrag(i).ToString
+                File.AppendAllText(saveLocation.Text & Line3f, String.Join("; ", tempfile) & Environment.NewLine)
+
+            Next
+
+        Catch ex As Exception 'wenn was nicht geht.
+        End Try
+
+    End Sub
+
+#End Region
+
+End Class
