@@ -19,6 +19,20 @@ Partial Public Class Form1
     ''' </summary>
     Public Datenkonsistenz(,) As Integer
     Public Anlage As Integer
+    Public arguments() As String
+
+    Public Structure Solaranlage
+        Dim Jahr, Monat, PVLogNummer As Integer
+        Dim Tagesertrag(), Monatsertrag(), MonatsertragVorjahr(), Minutenertrag() As Double
+        Dim Anlagenleistung, Jahressollertrag As Double
+        Dim Aktualisierungsstand As Date
+    End Structure
+
+    Public Structure Korrekturwerte
+        Dim t, m, j As Integer
+        Dim a As String
+        Dim w As Double
+    End Structure
 
     Friend WithEvents statusBox As System.Windows.Forms.TextBox
     Friend WithEvents monthBox As System.Windows.Forms.TextBox
@@ -34,6 +48,98 @@ Partial Public Class Form1
     Friend WithEvents monthList As System.Windows.Forms.ListView
     Friend WithEvents monthChart As System.Windows.Forms.DataVisualization.Charting.Chart
 
+#Region "Ertragsgrafik Tag"
+
+    Private Sub Tagesgrafik()
+        Dim Monat As Integer, Tage As Integer, f1(2) As Double, Summe(2) As Double, T_sollertrag As Double,
+            Resttage As Integer, f5 As Double, lvi(7) As String
+
+        DatenfileFehlt = False
+        Datenwerte_Monat_EinlesenAusFile()
+        If DatenfileFehlt Then
+            dayChart.Titles.Clear()
+            dayChart.Series.Clear()
+            dayChart.Titles.Add(monthBox.Text + "/" + yearBox.Text)
+            dayChart.Titles.Add("Datenfile fehlt")
+        Else
+            dayList.Items.Clear()
+            dayList.View = View.Details
+            dayList.FullRowSelect = True
+            dayList.GridLines = True
+            dayList.BeginUpdate()
+
+            dayList.Columns(0).Text = "Tag"
+            dayList.Columns(1).Text = TB_L1Kurzbezeichnung.Text
+            dayList.Columns(2).Text = TB_L2Kurzbezeichnung.Text
+            dayList.Columns(3).Text = TB_L3Kurzbezeichnung.Text
+            dayList.Columns(4).Text = "n" + TB_L1Kurzbezeichnung.Text
+            dayList.Columns(5).Text = "n" + TB_L2Kurzbezeichnung.Text
+            dayList.Columns(6).Text = "n" + TB_L3Kurzbezeichnung.Text
+            dayList.Columns(7).Text = "% " + TB_L1Kurzbezeichnung.Text
+
+            Monat = CInt(monthBox.Text)
+            Tage = DateTime.DaysInMonth(CInt(yearBox.Text), Monat)
+            ' Expected day value: the month's share of the annual target, equal for all days.
+            T_sollertrag = PV1.Jahressollertrag * verteil(Monat - 1) / 100 / Tage
+            For i1 = 1 To Tage
+                f1(0) = PV1.Tagesertrag(i1) / PV1.Anlagenleistung
+                f1(1) = PV2.Tagesertrag(i1) / PV2.Anlagenleistung
+                f1(2) = PV3.Tagesertrag(i1) / PV3.Anlagenleistung
+                Summe(0) = Summe(0) + PV1.Tagesertrag(i1)
+                Summe(1) = Summe(1) + PV2.Tagesertrag(i1)
+                Summe(2) = Summe(2) + PV3.Tagesertrag(i1)
+                f5 = f1(0) / T_sollertrag * 100
+                lvi(0) = i1.ToString
+                lvi(1) = Format(PV1.Tagesertrag(i1), "##0.0")
+                lvi(2) = Format(PV2.Tagesertrag(i1), "##0.0")
+                lvi(3) = Format(PV3.Tagesertrag(i1), "##0.0")
+                lvi(4) = Stri_wag(f1(0))
+                lvi(5) = Stri_wag(f1(1))
+                lvi(6) = Stri_wag(f1(2))
+                lvi(7) = f5.ToString("###")
+                dayList.Items.Add(New ListViewItem(lvi))
+            Next
+
+            ' Monatshochrechnung: the month's sum in percent of the month's target, plus the days
+            ' after PV1.Aktualisierungsstand counted at target.
+            Resttage = Math.Min(Tage, Math.Max(0, DateDiff(DateInterval.Day, PV1.Aktualisierungsstand.Date, New Date(CInt(yearBox.Text), Monat, Tage))))
+            f5 = Summe(0) / PV1.Anlagenleistung / (T_sollertrag * Tage) * 100 + Resttage / Tage * 100
+            lvi(0) = "Monat"
+            lvi(1) = Format(Summe(0), "####")
+            lvi(2) = Format(Summe(1), "####")
+            lvi(3) = Format(Summe(2), "####")
+            lvi(4) = Stri_wag(Summe(0) / PV1.Anlagenleistung)
+            lvi(5) = Stri_wag(Summe(1) / PV2.Anlagenleistung)
+            lvi(6) = Stri_wag(Summe(2) / PV3.Anlagenleistung)
+            lvi(7) = f5.ToString("###")
+            dayList.Items.Add(New ListViewItem(lvi))
+            dayList.EndUpdate()
+
+            dayChart.Series.Clear()
+            dayChart.Series.Add(TB_L1Name.Text)
+            dayChart.Series.Add(TB_L2Name.Text)
+            dayChart.Series.Add(TB_L3Name.Text)
+            dayChart.Series(TB_L1Name.Text).Color = Color.Orange
+            dayChart.Series(TB_L2Name.Text).Color = Color.Blue
+            dayChart.Series(TB_L3Name.Text).Color = Color.LimeGreen
+            dayChart.ChartAreas(0).AxisX.Title = "Tage im Monat"
+            dayChart.ChartAreas(0).AxisY.Title = "spezifischer Ertrag in kWh/kWp"
+            For i1 = 1 To Tage
+                dayChart.Series(TB_L1Name.Text).Points.AddY(PV1.Tagesertrag(i1) / PV1.Anlagenleistung)
+                dayChart.Series(TB_L2Name.Text).Points.AddY(PV2.Tagesertrag(i1) / PV2.Anlagenleistung)
+                dayChart.Series(TB_L3Name.Text).Points.AddY(PV3.Tagesertrag(i1) / PV3.Anlagenleistung)
+            Next
+            dayChart.ChartAreas(0).AxisY.Maximum = Double.NaN
+            dayChart.ChartAreas(0).AxisY.Minimum = Double.NaN
+            dayChart.Titles.Clear()
+            dayChart.Titles.Add(monthBox.Text + "/" + yearBox.Text)
+            dayChart.Titles(0).Font = New Font("Arial", 16)
+            dayChart.ResetAutoValues()
+            dayChart.Invalidate()
+        End If
+    End Sub
+
+#End Region
 #Region "Ertragsgrafik Monat"
 
     Private Sub Monatsgrafik()
@@ -428,6 +534,52 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' Reads the day values of the shown month. Plant 1 comes from PV-Log when CB_L1PVLogEinlesen is
+    ''' ticked, otherwise from FreeSol. DatenfileFehlt is set when none of the three files exists.
+    ''' </summary>
+    Private Sub Datenwerte_Monat_EinlesenAusFile()
+        Dim Dateiname As String
+        Dateiname = "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_0_t.txt"
+        If CB_L1PVLogEinlesen.Checked Then
+            PV1.Tagesertrag = readFileToArray("PVL_" & PV1.PVLogNummer & Dateiname, 32, 0, 3)
+        Else
+            PV1.Tagesertrag = readFileToArray("FS_" & PV1.PVLogNummer & Dateiname, 32, 0, 3)
+        End If
+        PV2.Tagesertrag = readFileToArray("FS_" & PV2.PVLogNummer & Dateiname, 32, 0, 3)
+        PV3.Tagesertrag = readFileToArray("FS_" & PV3.PVLogNummer & Dateiname, 32, 0, 3)
+        ' readFileToArray marks a missing file with 999999 in slot 0.
+        If PV1.Tagesertrag(0) = 999999 And PV2.Tagesertrag(0) = 999999 And PV3.Tagesertrag(0) = 999999 Then
+            DatenfileFehlt = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes the year file of month values of each plant. The shown month gets the sum of the day
+    ''' values in memory, so corrections count; the other months keep what the file had.
+    ''' </summary>
+    Private Sub MonatswerteFilesAktualisieren()
+        Dim Monat As Integer = CInt(monthBox.Text)
+        For Each PV As Solaranlage In New Solaranlage() {PV1, PV2, PV3}
+            Dim Dateiname As String = "PVL_" & PV.PVLogNummer & "_" & yearBox.Text & "_0_0_m.txt"
+            Dim Monatswerte() As Double = readFileToArray(Dateiname, 13, 0, 2)
+            Monatswerte(Monat) = 0
+            For i As Integer = 1 To 31
+                Monatswerte(Monat) = Monatswerte(Monat) + PV.Tagesertrag(i)
+            Next
+            Dim xElement As XElement = <a><![CDATA[Home
+Solaranlage
+--------------------------------------------------------------------------------------------------------
+Monat; Jahr; Einspeisung in kWh
+ 
+]]></a>
+            File.WriteAllText(saveLocation.Text & Dateiname, xElement.Value)
+            For i As Integer = 1 To 12
+                File.AppendAllText(saveLocation.Text & Dateiname, i & "; " & yearBox.Text & "; " & Monatswerte(i) & Environment.NewLine)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Compares every monthly value of the year with the sum of its daily values. It changes
     ''' monthBox.Text while it runs.
     ''' </summary>
@@ -493,7 +645,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Previous month; from January it wraps to December of the previous year.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim Monat As Integer
         Monat = monthBox.Text
         If Monat > 1 Then
@@ -510,7 +662,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Next month; from December it wraps to January of the next year.
     ''' </summary>
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim Monat As Integer
         Monat = monthBox.Text
         If Monat < 12 Then
@@ -524,13 +676,13 @@ Partial Public Class Form1
         statusBox.Text = ""
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         yearBox.Text = CInt(yearBox.Text) - 1
         Grafikaktualisierung()
         statusBox.Text = ""
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         yearBox.Text = CInt(yearBox.Text) + 1
         Grafikaktualisierung()
         statusBox.Text = ""
@@ -625,7 +777,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Hilfe_Button(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Hilfe_Button(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         MessageBox.Show("Das Tool visualisiert Solarertragsdaten und Eigenverbaruchsdaten einer Solaranlage." _
         + vbNewLine + vbNewLine _
   + " Das Tool ist getestet mit der Anordnung Solarwerte (erste Spalte), Bezugswerte (2. Spalte), Einspeisung (3. Spalte)" _
@@ -649,7 +801,7 @@ Partial Public Class Form1
             + vbNewLine + vbNewLine _
             + "Während eines Datendownloads sollte man kein Datum ändern, könnte zum Abspeichern in falschen Files führen")
     End Sub
-    Private Sub ContextExit(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ContextExit(ByVal sender As Object, ByVal e As EventArgs) Handles BeendenToolStripMenuItem.Click
         Application.Exit()
     End Sub
 

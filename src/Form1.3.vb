@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Day arrays get indices 0 to 32 for days 1 to 31. Month arrays get 0 to 13 for months 1
         ' to 12.
@@ -22,6 +22,9 @@ Partial Public Class Form1
         ReDim PV1.Minutenertrag(287 + 1)
         ReDim PV2.Minutenertrag(287 + 1)
         ReDim PV3.Minutenertrag(287 + 1)
+        ReDim Minutenvergleich(288)
+        ReDim Datenkonsistenz(3, 12)
+        verteil = New Double() {3, 5, 8, 11, 13, 13, 13, 12, 9, 7, 4, 2}
 
         Anlage = 1
         RadioButton4.Checked = True
@@ -55,6 +58,9 @@ Partial Public Class Form1
         TB_L1FreeSolURL.Text = My.Settings.L1FreeSolURL
         TB_L2FreeSolURL.Text = My.Settings.L2FreeSolURL
         TB_L3FreeSolURL.Text = My.Settings.L3FreeSolURL
+        TB_L1MellaNexURL.Text = My.Settings.L1MellaNexURL
+        TB_L2MellaNexURL.Text = My.Settings.L2MellaNexURL
+        TB_L3MellaNexURL.Text = My.Settings.L3MellaNexURL
         CB_L1LoggerAktiv.Checked = My.Settings.L1LoggerAktiv
         CB_L2LoggerAktiv.Checked = My.Settings.L2LoggerAktiv
         CB_L3LoggerAktiv.Checked = My.Settings.L3LoggerAktiv
@@ -114,7 +120,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         My.Settings.Speicherort = saveLocation.Text
         My.Settings.MinAktNurBeiVollstDaten = CheckBox2.Checked
         My.Settings.L1Kurzbezeichnung = TB_L1Kurzbezeichnung.Text
@@ -129,6 +135,9 @@ Partial Public Class Form1
         My.Settings.L1FreeSolURL = TB_L1FreeSolURL.Text
         My.Settings.L2FreeSolURL = TB_L2FreeSolURL.Text
         My.Settings.L3FreeSolURL = TB_L3FreeSolURL.Text
+        My.Settings.L1MellaNexURL = TB_L1MellaNexURL.Text
+        My.Settings.L2MellaNexURL = TB_L2MellaNexURL.Text
+        My.Settings.L3MellaNexURL = TB_L3MellaNexURL.Text
         My.Settings.L1LoggerAktiv = CB_L1LoggerAktiv.Checked
         My.Settings.L2LoggerAktiv = CB_L2LoggerAktiv.Checked
         My.Settings.L3LoggerAktiv = CB_L3LoggerAktiv.Checked
@@ -159,7 +168,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' The path is joined directly with a file name, so it must end in a backslash.
     ''' </summary>
-    Private Sub saveLocation_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub saveLocation_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles saveLocation.Leave
         If Not saveLocation.Text.EndsWith("\") Then
             saveLocation.AppendText("\")
         End If
@@ -403,7 +412,7 @@ Partial Public Class Form1
     ''' Steps back one day. Day 1 wraps to the last day of the same month, and the month is not
     ''' changed.
     ''' </summary>
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Dim tagAnzahl As Integer = DateTime.DaysInMonth(yearBox.Text, monthBox.Text)
         Dim tag As Integer
 
@@ -420,7 +429,7 @@ Partial Public Class Form1
     ''' <summary>
     ''' Steps forward one day. The last day, or any value past it, wraps to 1 in the same month.
     ''' </summary>
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim tagAnzahl As Integer = DateTime.DaysInMonth(yearBox.Text, monthBox.Text)
         Dim tag As Integer
 
@@ -434,7 +443,10 @@ Partial Public Class Form1
         Grafikaktualisierung()
         statusBox.Text = ""
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click, minuteRefreshButton.Click
         MinutenwerteTagAktualisieren()
+    End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        MinutenwerteVortagAktualisieren()
     End Sub
 End Class

@@ -20,7 +20,7 @@ Imports System.Drawing.Color
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Public WebStatus As String
+    Public WebStatus As String = "Idle"
     Public Status As String
 
     Friend WithEvents refreshButton As System.Windows.Forms.Button
@@ -52,9 +52,9 @@ Partial Public Class Form1
                 Dim MinutenDateiExistiert As Boolean
                 Dim MinutenDateiExistiert_L2 As Boolean
                 Dim MinutenDateiExistiert_L3 As Boolean
-                MinutenDateiExistiert = File.Exists(saveLocation.Text + PV1.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
-                MinutenDateiExistiert_L2 = MinutenDateiExistiert And File.Exists(saveLocation.Text + PV2.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
-                MinutenDateiExistiert_L3 = MinutenDateiExistiert_L2 And File.Exists(saveLocation.Text + PV3.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
+                MinutenDateiExistiert = File.Exists(saveLocation.Text + "PVL_P_" + PV1.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
+                MinutenDateiExistiert_L2 = MinutenDateiExistiert And File.Exists(saveLocation.Text + "PVL_B_" + PV2.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
+                MinutenDateiExistiert_L3 = MinutenDateiExistiert_L2 And File.Exists(saveLocation.Text + "PVL_E_" + PV3.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
                 ' The L3 flag is true only when all three files exist. A new download happens if
                 ' any file is missing or if CheckBox2 is cleared; otherwise the saved files are
                 ' shown.
@@ -431,7 +431,7 @@ Partial Public Class Form1
         Datenkorrektur()
     End Sub
 
-    Private Sub TextBox11_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TextBox11_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dayBox.Leave
         Dim maxTage As Integer
         maxTage = Date.DaysInMonth(CInt(yearBox.Text), CInt(monthBox.Text))
         ' A day outside the month is reset to 1. maxTage follows the year, for example 29 for
@@ -439,7 +439,7 @@ Partial Public Class Form1
         If CInt(dayBox.Text) < 1 Or Val(dayBox.Text) > maxTage Then dayBox.Text = "1"
     End Sub
     
-    Private Sub TextBox11_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) 
+    Private Sub TextBox11_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dayBox.KeyDown
         If e.KeyCode = Keys.Return Then
             ' Keeps the Return key from reaching the text box.
             e.SuppressKeyPress = True
@@ -452,7 +452,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Dim maxTage As Integer
         Dim i As Integer
         Dim tmpDayBoxString As String
@@ -482,7 +482,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
         If RadioButton4.Checked = True Then
             ' Clearing the other buttons fires their handlers before Anlage is set. They reset
             ' Anlage to 0 only if it still holds their own number, so the new value set on the
@@ -495,7 +495,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton5.CheckedChanged
         If RadioButton5.Checked = True Then
             RadioButton4.Checked = False
             RadioButton6.Checked = False
@@ -505,7 +505,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub RadioButton6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton6_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton6.CheckedChanged
         If RadioButton6.Checked = True Then
             RadioButton5.Checked = False
             RadioButton4.Checked = False
@@ -515,7 +515,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimePicker1.ValueChanged
     End Sub
 
 End Class

@@ -179,7 +179,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         minuteCompareChart.Series.Clear()
         MinutenvergleichAktualisieren()
     End Sub
@@ -236,7 +236,7 @@ Partial Public Class Form1
         'counterfield: column with the counter value
         'valuefield: column with the needed value
 
-        ReDim readFileToArray(length)
+        Dim werte(length) As Double
         If System.IO.File.Exists(saveLocation.Text + filename) Then
 
             filename = saveLocation.Text + filename
@@ -253,7 +253,7 @@ Partial Public Class Form1
 
             'fill the array with zeros
             For i As Integer = 0 To length
-                readFileToArray(i) = 0
+                werte(i) = 0
             Next
 
             'now set the values from the file
@@ -276,15 +276,16 @@ Partial Public Class Form1
 
                 Else
                     If counter > 0 Then
-                        readFileToArray(counter) = CDbl(cut(valuefield))
+                        werte(counter) = CDbl(cut(valuefield))
                     End If
                 End If
             Next
         Else
 
-            readFileToArray(0) = 999999
+            werte(0) = 999999
 
         End If
+        Return werte
 
     End Function
 
@@ -299,7 +300,7 @@ Partial Public Class Form1
         'counterfield: column with the counter value
         'valuefield: column with the needed value
 
-        ReDim readMinFileToArray(length)
+        Dim werte(length) As Double
         If System.IO.File.Exists(saveLocation.Text + filename) Then
 
             filename = saveLocation.Text + filename
@@ -313,7 +314,7 @@ Partial Public Class Form1
 
             'fill the array with zeros
             For i As Integer = 0 To length
-                readMinFileToArray(i) = 0
+                werte(i) = 0
             Next
 
             'now set the values from the file
@@ -336,15 +337,16 @@ Partial Public Class Form1
 
                 Else
                     If counter > 0 Then
-                        readMinFileToArray(counter) = CDbl(cut(valuefield))
+                        werte(counter) = CDbl(cut(valuefield))
                     End If
                 End If
             Next
         Else
 
-            readMinFileToArray(0) = 999999
+            werte(0) = 999999
 
         End If
+        Return werte
 
     End Function
 
@@ -410,6 +412,57 @@ Tag; Monat; Jahr; Einspeisung in kWh
 
         Next
 
+    End Sub
+
+    ''' <summary>
+    ''' Minute values of the day in the boxes from PV-Log, stored under the letter of the plant whose
+    ''' number pcID is (P plant 1, B plant 2, E plant 3).
+    ''' </summary>
+    Private Sub getMinFromPVLog(ByVal pvlID As Integer, ByVal pcID As Integer)
+        Dim Typ As String = IIf(pcID = PV1.PVLogNummer, "P", IIf(pcID = PV2.PVLogNummer, "B", "E"))
+        Dim Tag As New Date(CInt(yearBox.Text), CInt(monthBox.Text), CInt(dayBox.Text))
+        getMinFromMellaNex("http://www.pv-log.com/Anlage/" & pvlID & ".php?File=min" & Tag.ToString("yyMMdd") & ".js", pcID, Typ)
+    End Sub
+
+#End Region
+
+#Region "MellaNex Crawler"
+
+    ''' <summary>
+    ''' Reads a minute file with lines m[mi++]="DD.MM.YY HH:MM:SS|W" (mean power of five minutes) and
+    ''' writes one file of 288 five-minute values for each day that it holds.
+    ''' </summary>
+    Private Sub getMinFromMellaNex(ByVal url As String, ByVal pcID As Integer, ByVal Typ As String)
+        Dim Fehler As Boolean
+        Dim reader As StreamReader = getStreamFromURL(url, Fehler)
+        If Fehler Then Exit Sub
+        Dim Tage As New Dictionary(Of Date, Double())
+        Dim CurrentLine, CurrentEntry() As String
+        While Not reader.EndOfStream
+            CurrentLine = reader.ReadLine
+            If CurrentLine.StartsWith("m[mi++]=") Then
+                'CurrentEntry: 0 = Tag; 1 = Monat; 2 = Jahr; 3 = Stunde; 4 = Minute; 5 = Sekunde; 6 = Leistung
+                CurrentEntry = CurrentLine.Replace("m[mi++]=""", "").Replace("""", "").Split({"."c, " "c, ":"c, "|"c})
+                Dim Tag As New Date(2000 + CInt(CurrentEntry(2)), CInt(CurrentEntry(1)), CInt(CurrentEntry(0)))
+                If Not Tage.ContainsKey(Tag) Then Tage(Tag) = New Double(287) {}
+                Tage(Tag)((CInt(CurrentEntry(3)) * 60 + CInt(CurrentEntry(4))) \ 5) = Val(CurrentEntry(6))
+            End If
+        End While
+        reader.Close()
+
+        For Each Tag As Date In Tage.Keys
+            Dim xElement As XElement = <a><![CDATA[Home
+Solaranlage
+--------------------------------------------------------------------------------------------------------
+Tag; Monat; Jahr; Stunde; Minute; Leistung in W
+ 
+]]></a>
+            Dim Zeilen As New System.Text.StringBuilder(xElement.Value)
+            For i As Integer = 0 To 287
+                Zeilen.AppendLine(String.Join("; ", Tag.Day, Tag.Month, Tag.Year, i \ 12, i Mod 12 * 5, Tage(Tag)(i)))
+            Next
+            File.WriteAllText(saveLocation.Text & "PVL_" & Typ & "_" & pcID & "_" & Tag.Year & "_" & Tag.Month & "_" & Tag.Day & "_min.txt", Zeilen.ToString)
+        Next
     End Sub
 
 #End Region

@@ -69,7 +69,7 @@ Partial Public Class Form1
     ''' Runs only while WebStatus is "Idle"; a click during a fetch does nothing, and the button is
     ''' also disabled until the end.
     ''' </summary>
-    Private Sub refreshButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub refreshButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refreshButton.Click
         If WebStatus = "Idle" Then
             WebStatus = "Photon"
             Status = "Datenabruf. Bitte warten."

@@ -250,6 +250,78 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property L1FreeSolURL() As String
+            Get
+                Return CType(Me("L1FreeSolURL"),String)
+            End Get
+            Set
+                Me("L1FreeSolURL") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property L2FreeSolURL() As String
+            Get
+                Return CType(Me("L2FreeSolURL"),String)
+            End Get
+            Set
+                Me("L2FreeSolURL") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property L3FreeSolURL() As String
+            Get
+                Return CType(Me("L3FreeSolURL"),String)
+            End Get
+            Set
+                Me("L3FreeSolURL") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property L1FreeSolEinlesen() As Boolean
+            Get
+                Return CType(Me("L1FreeSolEinlesen"),Boolean)
+            End Get
+            Set
+                Me("L1FreeSolEinlesen") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property L2FreeSolEinlesen() As Boolean
+            Get
+                Return CType(Me("L2FreeSolEinlesen"),Boolean)
+            End Get
+            Set
+                Me("L2FreeSolEinlesen") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
+        Public Property L3FreeSolEinlesen() As Boolean
+            Get
+                Return CType(Me("L3FreeSolEinlesen"),Boolean)
+            End Get
+            Set
+                Me("L3FreeSolEinlesen") = value
+            End Set
+        End Property
+        
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("False")>  _
         Public Property L1LoggerAktiv() As Boolean
             Get
