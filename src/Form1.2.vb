@@ -63,10 +63,6 @@ Partial Public Class Form1
             dayChart.Titles.Add("Datenfile fehlt")
         Else
             dayList.Items.Clear()
-            dayList.View = View.Details
-            dayList.FullRowSelect = True
-            dayList.GridLines = True
-            dayList.BeginUpdate()
 
             dayList.Columns(0).Text = "Tag"
             dayList.Columns(1).Text = TB_L1Kurzbezeichnung.Text
@@ -76,6 +72,7 @@ Partial Public Class Form1
             dayList.Columns(5).Text = "n" + TB_L2Kurzbezeichnung.Text
             dayList.Columns(6).Text = "n" + TB_L3Kurzbezeichnung.Text
             dayList.Columns(7).Text = "% " + TB_L1Kurzbezeichnung.Text
+            dayList.BeginUpdate()
 
             Monat = CInt(monthBox.Text)
             Tage = DateTime.DaysInMonth(CInt(yearBox.Text), Monat)

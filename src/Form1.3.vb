@@ -92,6 +92,7 @@ Partial Public Class Form1
             MessageBox.Show("Es existiert kein Verzeichnis " & saveLocation.Text & ", bitte anlegen.")
             saveLocation.Text = "c:\temp\"
             Me.Close()
+            Exit Sub
         End If
         Me.Text = "FreeSol EV 2.29"
 

@@ -336,6 +336,14 @@ Partial Class Form1
         Me.dayChart.Name = "dayChart"
         Me.dayChart.Size = New System.Drawing.Size(806, 660)
         Me.dayChart.TabIndex = 0
+        Me.ColumnHeader8.Width = 45
+        Me.ColumnHeader9.Width = 45
+        Me.ColumnHeader10.Width = 45
+        Me.ColumnHeader11.Width = 45
+        Me.ColumnHeader12.Width = 45
+        Me.ColumnHeader13.Width = 45
+        Me.ColumnHeader14.Width = 45
+        Me.ColumnHeader15.Width = 45
         Me.dayList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader8, Me.ColumnHeader9, Me.ColumnHeader10, Me.ColumnHeader11, Me.ColumnHeader12, Me.ColumnHeader13, Me.ColumnHeader14, Me.ColumnHeader15})
         Me.dayList.Dock = System.Windows.Forms.DockStyle.Right
         Me.dayList.FullRowSelect = True
