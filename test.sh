@@ -2,7 +2,7 @@
 # Builds the program, the stand-ins and the tests, then runs all tests under Mono and Xvfb.
 set -uo pipefail
 cd "$(dirname "$0")"
-dotnet build tests -v q -nologo || exit 1
+dotnet build tests -v q -nologo -clp:ErrorsOnly || exit 1
 runner="$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 export XDG_DATA_HOME="$(mktemp -d)" MONO_IOMAP=all
 xvfb-run -a mono "$runner" tests/bin/Debug/net48/Tests.dll -noappdomain -parallel none 2>&1 | tee "$XDG_DATA_HOME/out.txt"

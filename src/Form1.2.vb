@@ -56,6 +56,7 @@ Partial Public Class Form1
 
         DatenfileFehlt = False
         Datenwerte_Monat_EinlesenAusFile()
+        Datenkorrektur()
         If DatenfileFehlt Then
             dayChart.Titles.Clear()
             dayChart.Series.Clear()

@@ -371,6 +371,7 @@ Partial Public Class Form1
             TagesausgabeList.Add(reader.ReadLine.Replace("da[dx++]=""", "").Replace("""", ""))
         End While
 
+        reader.Close()
         TagesausgabeList.Reverse() 'Inhalt umdrehen, sodas wir vorne anfangen
 
         Dim CurrentLine, CurrentEntry() As String 'Current Line: Aktuell gelesene Zeile; CurrentEntry: Aufgespaltene Daten
@@ -490,6 +491,7 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
                 'Add every line (datapoint) to the list
                 TagesausgabeList.Add(reader.ReadLine.Replace("da[dx++]=""", "").Replace("""", ""))
             End While
+            reader.Close()
             TagesausgabeList.Reverse() 'Inhalt umdrehen, sodas wir vorne anfangen
 
             If TageswerteBerechnen Then
