@@ -460,7 +460,7 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
 ]]></a>
             Dim Zeilen As New System.Text.StringBuilder(xElement.Value)
             For i As Integer = 0 To 287
-                Zeilen.AppendLine(String.Join("; ", Tag.Day, Tag.Month, Tag.Year, i \ 12, i Mod 12 * 5, Tage(Tag)(i)))
+                Zeilen.AppendLine(String.Join("; ", Tag.Day, Tag.Month, Tag.Year, i \ 12, (i Mod 12) * 5, Tage(Tag)(i)))
             Next
             File.WriteAllText(saveLocation.Text & "PVL_" & Typ & "_" & pcID & "_" & Tag.Year & "_" & Tag.Month & "_" & Tag.Day & "_min.txt", Zeilen.ToString)
         Next

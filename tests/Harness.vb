@@ -53,7 +53,7 @@ Friend Module Harness
     Sub Minutendatei(datei As String, tag As Date, leistung As Func(Of Integer, Double))
         Dim s = Kopf & "Tag; Monat; Jahr; Stunde; Minute; Leistung in W" & vbLf & " " & vbLf
         For i = 1 To 288
-            s &= tag.Day & "; " & tag.Month & "; " & tag.Year & "; " & (i - 1) \ 12 & "; " & (i - 1) Mod 12 * 5 & "; " & leistung(i) & vbLf
+            s &= tag.Day & "; " & tag.Month & "; " & tag.Year & "; " & (i - 1) \ 12 & "; " & ((i - 1) Mod 12) * 5 & "; " & leistung(i) & vbLf
         Next
         Schreiben(datei, s)
     End Sub
