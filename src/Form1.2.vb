@@ -538,11 +538,7 @@ Partial Public Class Form1
     Private Sub Datenwerte_Monat_EinlesenAusFile()
         Dim Dateiname As String
         Dateiname = "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_0_t.txt"
-        If CB_L1PVLogEinlesen.Checked Then
-            PV1.Tagesertrag = readFileToArray("PVL_" & PV1.PVLogNummer & Dateiname, 32, 0, 3)
-        Else
-            PV1.Tagesertrag = readFileToArray("FS_" & PV1.PVLogNummer & Dateiname, 32, 0, 3)
-        End If
+        PV1.Tagesertrag = readFileToArray(If(CB_L1PVLogEinlesen.Checked, "PVL_", "FS_") & PV1.PVLogNummer & Dateiname, 32, 0, 3)
         PV2.Tagesertrag = readFileToArray("FS_" & PV2.PVLogNummer & Dateiname, 32, 0, 3)
         PV3.Tagesertrag = readFileToArray("FS_" & PV3.PVLogNummer & Dateiname, 32, 0, 3)
         ' readFileToArray marks a missing file with 999999 in slot 0.
@@ -570,10 +566,11 @@ Solaranlage
 Monat; Jahr; Einspeisung in kWh
  
 ]]></a>
-            File.WriteAllText(saveLocation.Text & Dateiname, xElement.Value)
+            Dim Zeilen As New System.Text.StringBuilder(xElement.Value)
             For i As Integer = 1 To 12
-                File.AppendAllText(saveLocation.Text & Dateiname, i & "; " & yearBox.Text & "; " & Monatswerte(i) & Environment.NewLine)
+                Zeilen.AppendLine(i & "; " & yearBox.Text & "; " & Monatswerte(i))
             Next
+            File.WriteAllText(saveLocation.Text & Dateiname, Zeilen.ToString)
         Next
     End Sub
 
