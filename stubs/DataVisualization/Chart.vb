@@ -1,5 +1,6 @@
 ' Stand-in for the framework's chart control System.Windows.Forms.DataVisualization.Charting,
-' used under Mono (whose copy throws NotImplementedException). Draws plain bars and lines.
+' used under Mono (whose copy throws NotImplementedException). Draws plain bars and lines, a legend,
+' the Y scale and the custom labels of the X axis.
 Imports System.Collections.Generic
 Imports System.Drawing
 
@@ -24,6 +25,9 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             ResizeRedraw = True
         End Sub
 
+        ' Colours of the series that set none, by their place in Series.
+        Private Shared ReadOnly Palette As Color() = {Color.SteelBlue, Color.DarkOrange, Color.SeaGreen, Color.Crimson, Color.MediumPurple, Color.Sienna}
+
         Public Sub ResetAutoValues()
             Invalidate()
         End Sub
@@ -41,17 +45,13 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Dim ax As Axis = Nothing, ay As Axis = Nothing
             If ChartAreas.Count > 0 Then ax = ChartAreas(0).AxisX : ay = ChartAreas(0).AxisY
             Dim lh As Single = Font.GetHeight(g)
-            Dim plot As New RectangleF(10, top + lh + 4, ClientSize.Width - 20, ClientSize.Height - top - 2 * lh - 14)
-            If plot.Width < 2 OrElse plot.Height < 2 Then Return
-            If ay IsNot Nothing AndAlso ay.Title <> "" Then g.DrawString(ay.Title, Font, Brushes.Black, plot.Left, top)
-            If ax IsNot Nothing AndAlso ax.Title <> "" Then g.DrawString(ax.Title, Font, Brushes.Black, (ClientSize.Width - g.MeasureString(ax.Title, Font).Width) / 2, plot.Bottom + 4)
-            g.DrawRectangle(Pens.Gray, plot.X, plot.Y, plot.Width, plot.Height)
 
-            Dim lo As Double = 0, hi As Double = 0, n As Double = 0, shown As New List(Of Series)
+            Dim lo As Double = 0, hi As Double = 0, n As Double = 0, shown As New List(Of Series), colours As New List(Of Color)
             For i As Integer = 0 To Series.Count - 1
                 Dim s As Series = Series(i)
                 If s.Color = Color.Transparent Then Continue For
                 shown.Add(s)
+                colours.Add(If(s.Color.IsEmpty, Palette(i Mod Palette.Length), s.Color))
                 n = Math.Max(n, s.Points.Count)
                 For j As Integer = 0 To s.Points.Count - 1
                     lo = Math.Min(lo, s.Points(j).YValues(0)) : hi = Math.Max(hi, s.Points(j).YValues(0))
@@ -62,16 +62,47 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             If ax IsNot Nothing AndAlso Not Double.IsNaN(ax.Maximum) Then n = ax.Maximum
             If hi <= lo Then hi = lo + 1
             If n <= 0 Then n = 1
+
+            ' Above the plot: the Y title, then each shown series' name in its colour (the legend).
+            If ay IsNot Nothing AndAlso ay.Title <> "" Then g.DrawString(ay.Title, Font, Brushes.Black, 10, top)
+            Dim legendX As Single = 10
+            For k As Integer = 0 To shown.Count - 1
+                Using br As New SolidBrush(colours(k)) : g.DrawString(shown(k).Name, Font, br, legendX, top + lh) : End Using
+                legendX += g.MeasureString(shown(k).Name, Font).Width + 10
+            Next
+            ' Left of the plot: the Y scale, five values from low to high.
+            Dim scale(4) As Double, scaleWidth As Single = 0
+            For k As Integer = 0 To 4
+                scale(k) = lo + k * (hi - lo) / 4
+                scaleWidth = Math.Max(scaleWidth, g.MeasureString(scale(k).ToString("0.##"), Font).Width)
+            Next
+            Dim plot As New RectangleF(10 + scaleWidth, top + 2 * lh + 4, ClientSize.Width - scaleWidth - 30, ClientSize.Height - top - 4 * lh - 14)
+            If plot.Width < 2 OrElse plot.Height < 2 Then Return
             Dim slot As Single = CSng(plot.Width / n)
             Dim yOf = Function(v As Double) CSng(plot.Bottom - (Math.Max(lo, Math.Min(hi, v)) - lo) / (hi - lo) * plot.Height)
+            g.DrawRectangle(Pens.Gray, plot.X, plot.Y, plot.Width, plot.Height)
+            For Each v As Double In scale
+                Dim t As String = v.ToString("0.##")
+                g.DrawString(t, Font, Brushes.Black, plot.Left - g.MeasureString(t, Font).Width, yOf(v) - lh / 2)
+                g.DrawLine(Pens.Gray, plot.Left - 3, yOf(v), plot.Left, yOf(v))
+            Next
+            ' Below the plot: the custom labels, each centred on its range of the X scale, then the X title.
+            If ax IsNot Nothing Then
+                For k As Integer = 0 To ax.CustomLabels.Count - 1
+                    Dim l As CustomLabel = ax.CustomLabels(k)
+                    g.DrawString(l.Text, Font, Brushes.Black, CSng(plot.Left + (l.FromPosition + l.ToPosition) / 2 * slot - g.MeasureString(l.Text, Font).Width / 2), plot.Bottom + 2)
+                Next
+                If ax.Title <> "" Then g.DrawString(ax.Title, Font, Brushes.Black, (ClientSize.Width - g.MeasureString(ax.Title, Font).Width) / 2, plot.Bottom + lh + 4)
+            End If
+
             Dim bars As Integer = 0
             For Each s As Series In shown
                 If s.ChartType <> SeriesChartType.Line Then bars += 1
             Next
             Dim b As Integer = 0
             g.SetClip(plot)
-            For Each s As Series In shown
-                Dim c As Color = If(s.Color.IsEmpty, Color.SteelBlue, s.Color)
+            For k As Integer = 0 To shown.Count - 1
+                Dim s As Series = shown(k), c As Color = colours(k)
                 If s.ChartType = SeriesChartType.Line Then
                     If s.Points.Count > 1 Then
                         Dim pts(s.Points.Count - 1) As PointF
