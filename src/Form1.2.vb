@@ -288,8 +288,8 @@ Partial Public Class Form1
 
             ' Jahreshochrechnung
             f5 = (f1(0) / PV1.Jahressollertrag) * 100 + f8 + verteil(CInt(monthBox.Text) - 1) * (DateTime.DaysInMonth(PV1.Aktualisierungsstand.Year, PV1.Aktualisierungsstand.Month) - PV1.Aktualisierungsstand.Day) / DateTime.DaysInMonth(PV1.Aktualisierungsstand.Year, PV1.Aktualisierungsstand.Month)
-            f6 = (f1(1) / PV1.Jahressollertrag) * 100 + f9 + verteil(CInt(monthBox.Text) - 1) * (DateTime.DaysInMonth(PV2.Aktualisierungsstand.Year, PV2.Aktualisierungsstand.Month) - PV2.Aktualisierungsstand.Day) / DateTime.DaysInMonth(PV2.Aktualisierungsstand.Year, PV2.Aktualisierungsstand.Month)
-            f7 = (f1(2) / PV1.Jahressollertrag) * 100 + f4 + verteil(CInt(monthBox.Text) - 1) * (DateTime.DaysInMonth(PV3.Aktualisierungsstand.Year, PV3.Aktualisierungsstand.Month) - PV3.Aktualisierungsstand.Day) / DateTime.DaysInMonth(PV3.Aktualisierungsstand.Year, PV3.Aktualisierungsstand.Month)
+            f6 = (f1(1) / PV2.Jahressollertrag) * 100 + f9 + verteil(CInt(monthBox.Text) - 1) * (DateTime.DaysInMonth(PV2.Aktualisierungsstand.Year, PV2.Aktualisierungsstand.Month) - PV2.Aktualisierungsstand.Day) / DateTime.DaysInMonth(PV2.Aktualisierungsstand.Year, PV2.Aktualisierungsstand.Month)
+            f7 = (f1(2) / PV3.Jahressollertrag) * 100 + f4 + verteil(CInt(monthBox.Text) - 1) * (DateTime.DaysInMonth(PV3.Aktualisierungsstand.Year, PV3.Aktualisierungsstand.Month) - PV3.Aktualisierungsstand.Day) / DateTime.DaysInMonth(PV3.Aktualisierungsstand.Year, PV3.Aktualisierungsstand.Month)
 
             lvi(0) = "Jahr"
             lvi(1) = "%"
@@ -366,7 +366,7 @@ Partial Public Class Form1
                     If PV1.Monatsertrag(i1) < 0.05 Then
                         Bedingung1 = False
                     End If
-                    If PV3.Monatsertrag(i1) < 0.05 Then
+                    If PV2.Monatsertrag(i1) < 0.05 Then
                         Bedingung2 = False
                     End If
 
@@ -426,7 +426,7 @@ Partial Public Class Form1
 
 
             ' Per-cell colours below only take effect while UseItemStyleForSubItems is False.
-            For i2 = 1 To 15
+            For i2 = 0 To 15
                 monthList.Items(i2).UseItemStyleForSubItems = False
             Next
 

@@ -46,9 +46,9 @@ Partial Public Class Form1
         If TB_L1Name.Text = "" Then TB_L1Name.Text = "PV1"
         If TB_L2Name.Text = "" Then TB_L2Name.Text = "PV2"
         If TB_L3Name.Text = "" Then TB_L3Name.Text = "PV3"
-        Label3.Text = My.Settings.L1Name
-        Label5.Text = My.Settings.L2Name
-        Label4.Text = My.Settings.L3Name
+        Label3.Text = TB_L1Name.Text
+        Label5.Text = TB_L2Name.Text
+        Label4.Text = TB_L3Name.Text
         TB_L1PVLogNummer.Text = My.Settings.L1PVLogNummer
         TB_L2PVLogNummer.Text = My.Settings.L2PVLogNummer
         TB_L3PVLogNummer.Text = My.Settings.L3PVLogNummer
@@ -340,7 +340,8 @@ Partial Public Class Form1
     End Sub
     ''' <summary>
     ''' Reads Korrekturwerte.txt in two passes. The first counts the usable lines to size kw, and
-    ''' the second fills kw from index 1. Both passes skip the same lines, so the count matches.
+    ''' the second fills kw from index 1. Both passes skip the same comment lines; each line that the
+    ''' second skips as not valid leaves one slot at the end empty.
     ''' </summary>
     Private Sub DatenkorrekturwerteEinlesen()
         'Die FreeSol-Logdaten liegen in X Dateien in Log-Verzeichnis vor
@@ -364,7 +365,7 @@ Partial Public Class Form1
                     Try
                         currentRow = MyReader.ReadFields()
                         ' Lines whose first field starts with ' are comments and are not counted.
-                        If Not (currentRow(0).Substring(0, 1) = "'") Then
+                        If Not currentRow(0).StartsWith("'") Then
 
                             kwAZ = kwAZ + 1
                         End If
@@ -388,7 +389,7 @@ Partial Public Class Form1
                 While Not MyReader.EndOfData
                     Try
                         currentRow = MyReader.ReadFields()
-                        If Not (currentRow(0).Substring(0, 1) = "'") Then
+                        If Not currentRow(0).StartsWith("'") Then
                             kw(zeile).t = currentRow(0)
                             kw(zeile).m = currentRow(1)
                             kw(zeile).j = currentRow(2)
@@ -402,6 +403,11 @@ Partial Public Class Form1
 
                     Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
                         MsgBox("Line " & ex.Message & "is not valid and will be skipped.")
+                    Catch ex As Exception
+                        ' Too few fields or a day, month or year that is not a number: the entry
+                        ' is cleared, so a half-filled one applies no correction.
+                        kw(zeile) = Nothing
+                        MsgBox("Line " & Join(currentRow) & " is not valid and will be skipped.")
                     End Try
                 End While
             End Using

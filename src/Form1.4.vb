@@ -59,13 +59,13 @@ Partial Public Class Form1
                 ' any file is missing or if CheckBox2 is cleared; otherwise the saved files are
                 ' shown.
                 If MinutenDateiExistiert_L3 = False Or CheckBox2.Checked = False Then
-                    ' Builds the entered date from 1.1.0001 by shifting day, then month, then
-                    ' year. Days go first because January has 31 days, so any day fits. Example
-                    ' for 15.3.2011: +14 days gives 15.1.0001, +2 months gives 15.3.0001, +2010
-                    ' years gives 15.3.2011.
-                    heute = heute.AddDays(CInt(dayBox.Text) - heute.Day)
-                    heute = heute.AddMonths(CInt(monthBox.Text) - heute.Month)
+                    ' Builds the entered date from 1.1.0001 by shifting year, then month, then
+                    ' day. Days go last, so the 29th of February of a leap year fits. Example
+                    ' for 15.3.2011: +2010 years gives 1.1.2011, +2 months gives 1.3.2011, +14
+                    ' days gives 15.3.2011.
                     heute = heute.AddYears(CInt(yearBox.Text) - heute.Year)
+                    heute = heute.AddMonths(CInt(monthBox.Text) - heute.Month)
+                    heute = heute.AddDays(CInt(dayBox.Text) - heute.Day)
                     ' With CheckBox2 set, minute values are fetched only for days up to
                     ' PV1.Aktualisierungsstand.
                     If heute.CompareTo(PV1.Aktualisierungsstand) <= 0 Or CheckBox2.Checked = False Then
@@ -225,6 +225,7 @@ Partial Public Class Form1
 
             ' Each label is centred on hour × 12. For example, 12.00 covers 134 to 154 around slot
             ' 144.
+            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Clear()
             n4 = New CustomLabel
             n4.Text = "12.00"
             n4.FromPosition = 134
@@ -252,7 +253,7 @@ Partial Public Class Form1
             n20 = New CustomLabel
             n20.Text = "16.00"
             n20.FromPosition = 182
-            n20.ToPosition = 212
+            n20.ToPosition = 202
             minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n20)
 
             n24 = New CustomLabel
@@ -436,7 +437,7 @@ Partial Public Class Form1
         maxTage = Date.DaysInMonth(CInt(yearBox.Text), CInt(monthBox.Text))
         ' A day outside the month is reset to 1. maxTage follows the year, for example 29 for
         ' February 2012.
-        If CInt(dayBox.Text) < 1 Or Val(dayBox.Text) > maxTage Then dayBox.Text = "1"
+        If Val(dayBox.Text) < 1 Or Val(dayBox.Text) > maxTage Then dayBox.Text = "1"
     End Sub
     
     Private Sub TextBox11_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dayBox.KeyDown

@@ -33,6 +33,7 @@ Partial Public Class Form1
                 .ChartAreas(0).AxisX.Interval = 24
                 .ChartAreas(0).AxisX.Maximum = 288
                 Dim CustomLabel As CustomLabel
+                .ChartAreas(0).AxisX.CustomLabels.Clear()
                 CustomLabel = New CustomLabel()
                 CustomLabel.Text = "12.00"
                 CustomLabel.FromPosition = 134
@@ -56,7 +57,7 @@ Partial Public Class Form1
                 CustomLabel = New CustomLabel()
                 CustomLabel.Text = "16.00"
                 CustomLabel.FromPosition = 182
-                CustomLabel.ToPosition = 212
+                CustomLabel.ToPosition = 202
                 .ChartAreas(0).AxisX.CustomLabels.Add(CustomLabel)
                 CustomLabel = New CustomLabel()
                 CustomLabel.Text = "20.00"
@@ -221,7 +222,11 @@ Partial Public Class Form1
 
     Private Function getStringFromURL(ByVal url As String, ByRef Fehler As Boolean) As String
         'Directly read a url to a string
-        Return getStreamFromURL(url, Fehler).ReadToEnd 'Benötigt eine ganze Weile
+        Dim reader As StreamReader = getStreamFromURL(url, Fehler)
+        If Fehler Then Return ""
+        Using reader
+            Return reader.ReadToEnd 'Benötigt eine ganze Weile
+        End Using
 
     End Function
 
@@ -477,6 +482,7 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
         Try
             Dim Fehler As Boolean
             Dim reader As StreamReader = getStreamFromURL(FreeSolURL, Fehler) 'Get the data from the web-page
+            If Fehler Then Exit Sub
             Daten = "" 'Data: Clear the value from the last run
 
             Dim CurrentEntry() As String 'CurrentEntry: Aufgespaltene Daten
@@ -536,7 +542,20 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
 
             FSAnlage.Tagesertrag = readFileToArray("FS_" & pcID & FileEnde, 32, 0, 3)
 
-            'Datenfile2 Schreiben:
+            'Tageserträge des Monats übernehmen
+            For Each Line2f In TagesausgabeList
+                CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
+                'CurrentEntry: 0 = Tag; 1 = Monat; 2 = Jahr; 3 = Einspeisung
+
+                'Nur in den Monat schreiben
+                If Val(CurrentEntry(1)) = Val(monthBox.Text) And Val(CurrentEntry(2)) + 2000 = Val(yearBox.Text) Then
+                    'Datenbeginn: Wenn der Datequelle Müll ist, ignorieren!
+                    If CInt(CurrentEntry(3)) > 0 Then FSAnlage.Tagesertrag(CInt(Val(CurrentEntry(0)))) = CInt(CurrentEntry(3)) / 1000
+                End If
+
+            Next
+
+            'Datenfile2 Schreiben, erst wenn alle Einträge gelesen sind:
             For Each Line2f In TagesausgabeList
                 CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
 
@@ -556,19 +575,6 @@ Tag; Monat; Jahr; Einspeisung in kWh
 
             Next
 
-            'Tageserträge des Monats übernehmen
-            For Each Line2f In TagesausgabeList
-                CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
-                'CurrentEntry: 0 = Tag; 1 = Monat; 2 = Jahr; 3 = Einspeisung
-
-                'Nur in den Monat schreiben
-                If Val(CurrentEntry(1)) = Val(monthBox.Text) And Val(CurrentEntry(2)) + 2000 = Val(yearBox.Text) Then
-                    'Datenbeginn: Wenn der Datequelle Müll ist, ignorieren!
-                    If CInt(CurrentEntry(3)) > 0 Then FSAnlage.Tagesertrag(CInt(Val(CurrentEntry(0)))) = CInt(CurrentEntry(3)) / 1000
-                End If
-
-            Next
-
             'Daten in CSV-Tagesdatenfile2 schreiben
             Dim tempfile(4) As String
             For i = 1 To Date.DaysInMonth(CInt(Val(yearBox.Text)), CInt(Val(monthBox.Text)))
@@ -583,6 +589,7 @@ Tag; Monat; Jahr; Einspeisung in kWh
             Next
 
         Catch ex As Exception 'wenn was nicht geht.
+            MessageBox.Show("Daten können nicht gelesen werden, Abbruch: " & FreeSolURL)
         End Try
 
     End Sub

@@ -100,6 +100,24 @@ Friend Module Harness
         GetType(Control).GetMethod(methode, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {e})
     End Sub
 
+    ''' <summary>Runs a step, closes each message box that it shows and returns how many there were.</summary>
+    Function Meldungen(schritt As Action) As Integer
+        Dim anzahl = 0
+        Dim uhr As New Timer With {.Interval = 100}
+        AddHandler uhr.Tick, Sub()
+                                 For Each fenster As Form In Application.OpenForms
+                                     If Not TypeOf fenster Is Form1 Then fenster.Close() : anzahl += 1 : Exit For
+                                 Next
+                             End Sub
+        uhr.Start()
+        Try
+            schritt()
+        Finally
+            uhr.Stop()
+        End Try
+        Return anzahl
+    End Function
+
     Function Zelle(liste As ListView, zeile As Integer, spalte As Integer) As String
         Return liste.Items(zeile).SubItems(spalte).Text
     End Function

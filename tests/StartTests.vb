@@ -77,6 +77,9 @@ Public Class StartTests
             f.dayBox.Text = "29"
             Auslösen(f.dayBox, "OnLeave", EventArgs.Empty)
             Assert.Equal("29", f.dayBox.Text)
+            f.dayBox.Text = ""
+            Auslösen(f.dayBox, "OnLeave", EventArgs.Empty)
+            Assert.Equal("1", f.dayBox.Text)
             f.dayBox.Text = "32"
             Dim taste As New KeyEventArgs(Keys.Return)
             Auslösen(f.dayBox, "OnKeyDown", taste)

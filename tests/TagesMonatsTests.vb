@@ -91,6 +91,25 @@ Public Class TagesMonatsTests
     End Sub
 
     <Fact>
+    Public Sub Aktualisieren_FehlerInDerQuelle_LässtDateiUndMeldet()
+        Dim w = Web(), d = Ordner(), url = "http://127.0.0.1:" & Port & "/l8"
+        Schreiben(w & "l8/days_hist.js", "da[dx++]=""02.03.24|""" & vbLf & "da[dx++]=""01.03.24|9000""" & vbLf)
+        Tagesdatei(d & "FS_11_2024_3_0_t.txt", 2024, 3, 7, 7)
+        Dim f = Öffnen(d, Sub(s)
+                              s.L1FreeSolEinlesen = True : s.L3FreeSolEinlesen = True
+                              s.L1FreeSolURL = url : s.L3FreeSolURL = url : s.FilePrefix = "fehlt"
+                          End Sub)
+        Try
+            Zeigen(f, 2024, 3)
+            ' An entry without a value and a missing file: one notice each, and the day file keeps its values.
+            Assert.Equal(2, Meldungen(Sub() f.refreshButton.PerformClick()))
+            Assert.Equal({"7.0", "7.0"}, {Zelle(f.dayList, 0, 1), Zelle(f.dayList, 1, 1)})
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Monatsgrafik_SummenHochrechnungRollierendUndKonsistenz()
         Dim d = Ordner()
         Jahresdatei(d & "PVL_11_2024_0_0_m.txt", 2024, 10, 20, 30, 40, 50, 60, 70, 80, 90, 100, 110, 120)
@@ -110,6 +129,7 @@ Public Class TagesMonatsTests
             Assert.Equal(Color.Red, f.monthList.Items(1).SubItems(1).ForeColor)
             Assert.Equal(Color.LimeGreen, f.monthList.Items(2).SubItems(1).ForeColor)
             Assert.NotEqual(Color.Red, f.monthList.Items(0).SubItems(1).ForeColor)
+            Assert.False(f.monthList.Items(0).UseItemStyleForSubItems)
             Assert.Equal(8.0, f.monthChart.Series(0).Points(3).YValues(0))
 
             Zeigen(f, 2011, 4)
@@ -122,12 +142,15 @@ Public Class TagesMonatsTests
     <Fact>
     Public Sub Korrekturwerte_TagUndMonat()
         Dim d = Ordner()
-        Schreiben(d & "Korrekturwerte.txt", "' Kommentar 1.3.2024 PV1 99" & vbLf & "5.3.2024 PV1 12,4" & vbLf & "7.3.2024 PV2 9" & vbLf & "0.3.2024 PV2 55,5" & vbLf)
+        Schreiben(d & "Korrekturwerte.txt", "' Kommentar 1.3.2024 PV1 99" & vbLf & "5.3.2024 PV1 12,4" & vbLf & "7.3.2024 PV2 9" & vbLf & "0.3.2024 PV2 55,5" & vbLf &
+                  " 6.3.2024 PV1 1" & vbLf & "1.3.2024 PV1" & vbLf)
         Tagesdatei(d & "FS_11_2024_3_0_t.txt", 2024, 3, 1, 1, 1, 1, 1, 1, 1)
         Tagesdatei(d & "FS_12_2024_3_0_t.txt", 2024, 3, 2, 2, 2, 2, 2, 2, 2)
-        Dim f = Öffnen(d)
+        Dim f As Form1 = Nothing
+        ' An empty first field and a line without a value are skipped with a notice each.
+        Assert.Equal(2, Meldungen(Sub() f = Öffnen(d)))
         Try
-            Assert.Equal(3, f.kwAZ)
+            Assert.Equal(5, f.kwAZ)
             Zeigen(f, 2024, 3)
             Assert.Equal({"1.0", "12.4", "9.0"}, {Zelle(f.dayList, 0, 1), Zelle(f.dayList, 4, 1), Zelle(f.dayList, 6, 2)})
             ' The corrected day rebuilds plant 1's month value; plant 2's month entry wins over its days.
