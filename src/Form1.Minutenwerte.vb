@@ -48,13 +48,13 @@ Partial Public Class Form1
                 Button11.Enabled = False
                 dayBox.Enabled = False
 
-                Dim heute As New Date
+                Dim Datum As New Date
                 Dim MinutenDateiExistiert As Boolean
                 Dim MinutenDateiExistiert_L2 As Boolean
                 Dim MinutenDateiExistiert_L3 As Boolean
-                MinutenDateiExistiert = File.Exists(saveLocation.Text + "PVL_P_" + PV1.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
-                MinutenDateiExistiert_L2 = MinutenDateiExistiert And File.Exists(saveLocation.Text + "PVL_B_" + PV2.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
-                MinutenDateiExistiert_L3 = MinutenDateiExistiert_L2 And File.Exists(saveLocation.Text + "PVL_E_" + PV3.PVLogNummer.ToString + "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt")
+                MinutenDateiExistiert = File.Exists(saveLocation.Text + "PVL_P_" + PV1.PVLogNummer.ToString + "_" + yearBox.Text + "_" + monthBox.Text + "_" + dayBox.Text + "_min.txt")
+                MinutenDateiExistiert_L2 = MinutenDateiExistiert And File.Exists(saveLocation.Text + "PVL_B_" + PV2.PVLogNummer.ToString + "_" + yearBox.Text + "_" + monthBox.Text + "_" + dayBox.Text + "_min.txt")
+                MinutenDateiExistiert_L3 = MinutenDateiExistiert_L2 And File.Exists(saveLocation.Text + "PVL_E_" + PV3.PVLogNummer.ToString + "_" + yearBox.Text + "_" + monthBox.Text + "_" + dayBox.Text + "_min.txt")
                 ' The L3 flag is true only when all three files exist. A new download happens if
                 ' any file is missing or if CheckBox2 is cleared; otherwise the saved files are
                 ' shown.
@@ -63,12 +63,12 @@ Partial Public Class Form1
                     ' day. Days go last, so the 29th of February of a leap year fits. Example
                     ' for 15.3.2011: +2010 years gives 1.1.2011, +2 months gives 1.3.2011, +14
                     ' days gives 15.3.2011.
-                    heute = heute.AddYears(CInt(yearBox.Text) - heute.Year)
-                    heute = heute.AddMonths(CInt(monthBox.Text) - heute.Month)
-                    heute = heute.AddDays(CInt(dayBox.Text) - heute.Day)
+                    Datum = Datum.AddYears(CInt(yearBox.Text) - Datum.Year)
+                    Datum = Datum.AddMonths(CInt(monthBox.Text) - Datum.Month)
+                    Datum = Datum.AddDays(CInt(dayBox.Text) - Datum.Day)
                     ' With CheckBox2 set, minute values are fetched only for days up to
                     ' PV1.Aktualisierungsstand.
-                    If heute.CompareTo(PV1.Aktualisierungsstand) <= 0 Or CheckBox2.Checked = False Then
+                    If Datum.CompareTo(PV1.Aktualisierungsstand) <= 0 Or CheckBox2.Checked = False Then
                         ' Checked again right before WebStatus is set, so a second trigger cannot
                         ' start a parallel fetch. Button12_Click waits on this value.
                         If WebStatus = "Idle" Then
@@ -166,23 +166,22 @@ Partial Public Class Form1
     Private Sub MinutenwerteAnzeigen()
         DatenfileFehlt = False
         Dim BasisV As Double
-        Dim Basisl2, BasisL3, Basisl1, Verbrauchl1, Eigenverbrauchl1 As Double
+        Dim Bezug, Einspeisung, Solarertrag, Eigenverbrauch, Verbrauch As Double
         Dim i As Integer
-        ' This local Anlage hides the form field of the same name, so the radio-button choice is
-        ' not used or changed here.
-        Dim Anlage As Integer
+        ' The last slot that holds data in any series.
+        Dim LetzterSlot As Integer
         'Labels für Chartflächen
-        Dim n4, n8, n12, n16, n20, n24, n0 As CustomLabel
+        Dim n12, n08, n04, n00, n16, n20, n24 As CustomLabel
 
         Minutenwerte_EinlesenAusFile()
 
         ' Scans back from slot 288 for the last slot where any series is above zero. Setting i to
-        ' 1 makes the decrement end the loop. If all values are zero, Anlage stays 0, so no points
-        ' are drawn and the last-power label reads slot 0.
+        ' 1 makes the decrement end the loop. If all values are zero, LetzterSlot stays 0, so no
+        ' points are drawn and the last-power label reads slot 0.
         i = 288
         While i > 0
             If PV1.Minutenertrag(i) > 0 Or PV2.Minutenertrag(i) > 0 Or PV3.Minutenertrag(i) > 0 Then
-                Anlage = i
+                LetzterSlot = i
                 i = 1
             End If
             i = i - 1
@@ -226,47 +225,47 @@ Partial Public Class Form1
             ' Each label is centred on hour × 12. For example, 12.00 covers 134 to 154 around slot
             ' 144.
             minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Clear()
-            n4 = New CustomLabel
-            n4.Text = "12.00"
-            n4.FromPosition = 134
-            n4.ToPosition = 154
-            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n4)
-
-            n8 = New CustomLabel
-            n8.Text = "08.00"
-            n8.FromPosition = 86
-            n8.ToPosition = 106
-            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n8)
-
-            n12 = New CustomLabel        'horizontale Achse skalieren 
-            n12.Text = "04.00"
-            n12.FromPosition = 38
-            n12.ToPosition = 58
+            n12 = New CustomLabel
+            n12.Text = "12.00"
+            n12.FromPosition = 134
+            n12.ToPosition = 154
             minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n12)
 
+            n08 = New CustomLabel
+            n08.Text = "08.00"
+            n08.FromPosition = 86
+            n08.ToPosition = 106
+            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n08)
+
+            n04 = New CustomLabel        'horizontale Achse skalieren 
+            n04.Text = "04.00"
+            n04.FromPosition = 38
+            n04.ToPosition = 58
+            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n04)
+
+            n00 = New CustomLabel
+            n00.Text = "00.00"
+            n00.FromPosition = -10
+            n00.ToPosition = 10
+            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n00)
+
             n16 = New CustomLabel
-            n16.Text = "00.00"
-            n16.FromPosition = -10
-            n16.ToPosition = 10
+            n16.Text = "16.00"
+            n16.FromPosition = 182
+            n16.ToPosition = 202
             minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n16)
 
             n20 = New CustomLabel
-            n20.Text = "16.00"
-            n20.FromPosition = 182
-            n20.ToPosition = 202
+            n20.Text = "20.00"
+            n20.FromPosition = 230
+            n20.ToPosition = 250
             minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n20)
 
             n24 = New CustomLabel
-            n24.Text = "20.00"
-            n24.FromPosition = 230
-            n24.ToPosition = 250
+            n24.Text = "24.00"
+            n24.FromPosition = 278
+            n24.ToPosition = 298
             minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n24)
-
-            n0 = New CustomLabel
-            n0.Text = "24.00"
-            n0.FromPosition = 278
-            n0.ToPosition = 298
-            minuteChart.ChartAreas.Item(0).AxisX.CustomLabels.Add(n0)
 
             minuteChart.ChartAreas.Item(0).AxisY.Title = "aktuelle Leistung in W"
             'y Achse beschriften
@@ -291,7 +290,7 @@ Partial Public Class Form1
 
             ' Points are added only up to the last slot with data, so the lines stop there instead
             ' of running as zeros to midnight.
-            For i = 1 To Anlage
+            For i = 1 To LetzterSlot
                 minuteChart.Series.Item(TB_L1Name.Text).Points.AddY(PV1.Minutenertrag(i))
                 minuteChart.Series.Item(TB_L2Name.Text).Points.AddY(PV2.Minutenertrag(i))
                 minuteChart.Series.Item(TB_L3Name.Text).Points.AddY(PV3.Minutenertrag(i))
@@ -347,7 +346,7 @@ Partial Public Class Form1
         ' energy. Example: a constant 1200 W over 288 slots gives 345600 / 12 = 28800 Wh.
         Zwischenwert = Zwischenwert - PV1.Minutenertrag(0)
         Zwischenwert = Zwischenwert / 12
-        Basisl1 = Zwischenwert
+        Solarertrag = Zwischenwert
         Label27.Text = Zwischenwert.ToString
         Zwischenwert = 0
         For Each MinutenWert In PV2.Minutenertrag
@@ -355,7 +354,7 @@ Partial Public Class Form1
         Next MinutenWert
         Zwischenwert = Zwischenwert - PV2.Minutenertrag(0)
         Zwischenwert = Zwischenwert / 12
-        Basisl2 = Zwischenwert
+        Bezug = Zwischenwert
         Label28.Text = Zwischenwert.ToString
         Zwischenwert = 0
 
@@ -364,37 +363,37 @@ Partial Public Class Form1
         Next MinutenWert
         Zwischenwert = Zwischenwert - PV3.Minutenertrag(0)
         Zwischenwert = Zwischenwert / 12
-        BasisL3 = Zwischenwert
+        Einspeisung = Zwischenwert
         Label31.Text = Zwischenwert.ToString
         ' Daily consumption in Wh: generation plus purchase minus feed-in.
-        Eigenverbrauchl1 = Basisl1 + Basisl2 - BasisL3
-        Label33.Text = Eigenverbrauchl1.ToString
+        Verbrauch = Solarertrag + Bezug - Einspeisung
+        Label33.Text = Verbrauch.ToString
 
         ' Generation that was not fed in, which is the energy used on site.
-        Verbrauchl1 = Basisl1 - BasisL3
+        Eigenverbrauch = Solarertrag - Einspeisung
         ' Share of generation used on site. Zero generation, for example from a missing file,
         ' would divide by zero.
-        If Not Basisl1 = 0 Then
-            Label36.Text = (Verbrauchl1 / Basisl1 * 100).ToString("##.#") + "%"
+        If Not Solarertrag = 0 Then
+            Label36.Text = (Eigenverbrauch / Solarertrag * 100).ToString("##.#") + "%"
         Else
             Label36.Text = "nicht berechenbar"
         End If
-        If Not Eigenverbrauchl1 = 0 Then
+        If Not Verbrauch = 0 Then
             ' Share of consumption covered by own generation.
-            Label37.Text = (Verbrauchl1 / Eigenverbrauchl1 * 100).ToString("##0.#") + "%"
+            Label37.Text = (Eigenverbrauch / Verbrauch * 100).ToString("##0.#") + "%"
         Else
             Label37.Text = "nicht berechenbar"
         End If
-        Label38.Text = (Basisl1 - BasisL3).ToString
+        Label38.Text = (Solarertrag - Einspeisung).ToString
 
         ' Base-load power times 24 h gives the daily base-load energy. Example: 150 W gives 3600
         ' Wh.
         Label42.Text = (24 * BasisV).ToString("#####")
         Label46.Text = BasisV.ToString("####") + " W"
         ' Power in the last slot that holds data.
-        Label48.Text = PV1.Minutenertrag(Anlage).ToString("####") + " W"
-        If Not Eigenverbrauchl1 = 0 Then
-            Label45.Text = (24 * BasisV / Eigenverbrauchl1 * 100).ToString("##0.#") + "%"
+        Label48.Text = PV1.Minutenertrag(LetzterSlot).ToString("####") + " W"
+        If Not Verbrauch = 0 Then
+            Label45.Text = (24 * BasisV / Verbrauch * 100).ToString("##0.#") + "%"
         Else
             Label45.Text = "nicht berechenbar"
         End If
@@ -411,7 +410,7 @@ Partial Public Class Form1
             PV1.Minutenertrag(i) = 0
         Next
 
-        Dateiname = "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_" + dayBox.Text.ToString + "_min.txt"
+        Dateiname = "_" + yearBox.Text + "_" + monthBox.Text + "_" + dayBox.Text + "_min.txt"
         Try
             ' The P, B and E prefixes match the type letters passed to getMinFromMellaNex.
             PV1.Minutenertrag = readMinFileToArray("PVL_P_" & PV1.PVLogNummer & Dateiname, 288, -1, 5)
@@ -432,7 +431,7 @@ Partial Public Class Form1
         Datenkorrektur()
     End Sub
 
-    Private Sub TextBox11_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dayBox.Leave
+    Private Sub dayBox_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dayBox.Leave
         Dim maxTage As Integer
         maxTage = Date.DaysInMonth(CInt(yearBox.Text), CInt(monthBox.Text))
         ' A day outside the month is reset to 1. maxTage follows the year, for example 29 for
@@ -440,7 +439,7 @@ Partial Public Class Form1
         If Val(dayBox.Text) < 1 Or Val(dayBox.Text) > maxTage Then dayBox.Text = "1"
     End Sub
     
-    Private Sub TextBox11_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dayBox.KeyDown
+    Private Sub dayBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dayBox.KeyDown
         If e.KeyCode = Keys.Return Then
             ' Keeps the Return key from reaching the text box.
             e.SuppressKeyPress = True
