@@ -77,7 +77,7 @@ Partial Public Class Form1
                 minuteCompareChart.Series.Add("A_" & DateTimePicker1.Value.ToString)
                 minuteCompareChart.Series("A_" & DateTimePicker1.Value.ToString).ChartType = DataVisualization.Charting.SeriesChartType.Line
                 DatenfileFehlt = False
-                Minutenvergleich_PV1_EinlesenAusFile(DateTimePicker1.Value, Anlage)
+                Minutenvergleich_EinlesenAusFile(DateTimePicker1.Value, Anlage)
                 For i = 1 To 288
                     minuteCompareChart.Series("A_" & DateTimePicker1.Value.ToString).Points.AddY(Minutenvergleich(i) * 12)
                     '12 da Ergebnis in kWh/5Minuten
@@ -88,7 +88,7 @@ Partial Public Class Form1
                 minuteCompareChart.Series.Add("B_" & DateTimePicker2.Value.ToString)
                 minuteCompareChart.Series("B_" & DateTimePicker2.Value.ToString).ChartType = DataVisualization.Charting.SeriesChartType.Line
                 DatenfileFehlt = False
-                Minutenvergleich_PV1_EinlesenAusFile(DateTimePicker2.Value, Anlage)
+                Minutenvergleich_EinlesenAusFile(DateTimePicker2.Value, Anlage)
                 For i = 1 To 288
                     minuteCompareChart.Series("B_" & DateTimePicker2.Value.ToString).Points.AddY(Minutenvergleich(i) * 12)
                     '12 da Ergebnis in kWh/5Minuten
@@ -99,7 +99,7 @@ Partial Public Class Form1
                 minuteCompareChart.Series.Add("C_" & DateTimePicker3.Value.ToString)
                 minuteCompareChart.Series("C_" & DateTimePicker3.Value.ToString).ChartType = DataVisualization.Charting.SeriesChartType.Line
                 DatenfileFehlt = False
-                Minutenvergleich_PV1_EinlesenAusFile(DateTimePicker3.Value, Anlage)
+                Minutenvergleich_EinlesenAusFile(DateTimePicker3.Value, Anlage)
                 For i = 1 To 288
                     minuteCompareChart.Series("C_" & DateTimePicker3.Value.ToString).Points.AddY(Minutenvergleich(i) * 12)
                     '12 da Ergebnis in kWh/5Minuten
@@ -109,7 +109,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Minutenvergleich_PV1_EinlesenAusFile(ByVal Datum As Date, ByVal Anlage As Integer)
+    Private Sub Minutenvergleich_EinlesenAusFile(ByVal Datum As Date, ByVal Anlage As Integer)
 
         Dim Jahr, Monat, Tag As String
         Dim PVLog As String
@@ -119,13 +119,13 @@ Partial Public Class Form1
         Tag = Datum.Day.ToString
 
         Select Case Anlage
-            Case Is = 1
+            Case 1
                 PVLog = "PVL_P_" & PV1.PVLogNummer.ToString & "_"
                 PVLogFaktor = 1 / PV1.Anlagenleistung
-            Case Is = 2
+            Case 2
                 PVLog = "PVL_B_" & PV2.PVLogNummer.ToString & "_"
                 PVLogFaktor = 1 / PV2.Anlagenleistung
-            Case Is = 3
+            Case 3
                 PVLog = "PVL_E_" & PV3.PVLogNummer.ToString & "_"
                 PVLogFaktor = 1 / PV3.Anlagenleistung
             Case Else
@@ -248,11 +248,9 @@ Partial Public Class Form1
             Dim lines() As String = IO.File.ReadAllLines(filename)
             Dim counter As Integer = 0
             Dim cut() As String
-            Dim temp As String 'not needed, but can be easy used for debugging
             If counterfield = -1 Then
                 'Startwert aus der sechsten Zeile: Stunde im 4. Eintrag (*12) und Minute im 5. Eintrag (/5)
-                temp = lines(5)
-                cut = temp.Replace(" ", "").Split(";")
+                cut = lines(5).Replace(" ", "").Split(";")
                 counter = Val(cut(3)) * 12 + Val(cut(4)) / 5 '5min
             End If
 
@@ -263,8 +261,7 @@ Partial Public Class Form1
 
             'now set the values from the file
             For Each line As String In lines
-                temp = line
-                cut = temp.Replace(" ", "").Split(";")
+                cut = line.Replace(" ", "").Split(";")
                 If counterfield = -1 Then
                     'Einfach das hier immer rechnen. 5 Minuten Erhöhen
 
@@ -312,7 +309,6 @@ Partial Public Class Form1
             Dim lines() As String = IO.File.ReadAllLines(filename)
             Dim counter As Integer = 0
             Dim cut() As String
-            Dim temp As String 'not needed, but can be easy used for debugging
             If counterfield = -1 Then
                 counter = -5 '5min
             End If
@@ -324,8 +320,7 @@ Partial Public Class Form1
 
             'now set the values from the file
             For Each line As String In lines
-                temp = line
-                cut = temp.Replace(" ", "").Split(";")
+                cut = line.Replace(" ", "").Split(";")
                 If counterfield = -1 Then
                     'Einfach das hier immer rechnen. 5 Minuten Erhöhen
 
@@ -380,13 +375,13 @@ Partial Public Class Form1
         TagesausgabeList.Reverse() 'Inhalt umdrehen, sodas wir vorne anfangen
 
         Dim CurrentLine, CurrentEntry() As String 'Current Line: Aktuell gelesene Zeile; CurrentEntry: Aufgespaltene Daten
-        Dim VideoName As String
+        Dim Dateiname As String
 
         Dim Monatserträge(13) As Double
-        Dim VerstrichelerTag As Integer
+        Dim Monat As Integer
 
-        For VerstrichelerTag = 1 To 12
-            Monatserträge(VerstrichelerTag) = 0
+        For Monat = 1 To 12
+            Monatserträge(Monat) = 0
         Next
 
         For Each CurrentLine In TagesausgabeList
@@ -394,8 +389,8 @@ Partial Public Class Form1
 
             CurrentEntry = CurrentLine.Split({";"c, "."c, "|"c})
 
-            VideoName = "PVL_" & pcID & "_" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
-            Dim FileName As String = saveLocation.Text & VideoName
+            Dateiname = "PVL_" & pcID & "_" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
+            Dim FileName As String = saveLocation.Text & Dateiname
             Dim xElement As XElement = <a><![CDATA[Home
 Solaranlage
 --------------------------------------------------------------------------------------------------------
@@ -412,9 +407,9 @@ Tag; Monat; Jahr; Einspeisung in kWh
             'For every line (d.h. data point) write a datapoint in a file
 
             'Dateiname: PVL_pcID_Jahr_Monat_0_t.txt (Jahr in CurrentEntry(2))
-            VideoName = "PVL_" & pcID & "_" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
+            Dateiname = "PVL_" & pcID & "_" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
             CurrentEntry(3) = (CInt(CurrentEntry(3)) / 1000).ToString
-            File.AppendAllText(saveLocation.Text & VideoName, String.Join("; ", CurrentEntry) & Environment.NewLine) 'Geht recht easy
+            File.AppendAllText(saveLocation.Text & Dateiname, String.Join("; ", CurrentEntry) & Environment.NewLine) 'Geht recht easy
 
         Next
 
@@ -486,9 +481,9 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
             Daten = "" 'Data: Clear the value from the last run
 
             Dim CurrentEntry() As String 'CurrentEntry: Aufgespaltene Daten
-            Dim Line2f As String 'Zeile aus der Liste
-            Dim Line3f As String 'Name des Datenfiles
-            Dim i, VerstrichelerTag As Integer 'Loop-Counter
+            Dim CurrentLine As String 'Zeile aus der Liste
+            Dim Dateiname As String 'Name des Datenfiles
+            Dim i, Tag As Integer 'Loop-Counter
             Dim FSAnlage As Solaranlage
 
             Dim TagesausgabeList As New List(Of String) 'Die einzelnen Zeilen aus dem Data-File in eine Liste haun
@@ -529,22 +524,22 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
 
             Dim FileEnde As String
             'Es wird ein File pro Monat geschrieben
-            FileEnde = "_" & yearBox.Text.ToString & "_" & monthBox.Text.ToString & "_0_t.txt"
+            FileEnde = "_" & yearBox.Text & "_" & monthBox.Text & "_0_t.txt"
 
             DatenfileFehlt = True
 
             'Daten von F2 einlesen:
             ReDim FSAnlage.Tagesertrag(31)
 
-            For VerstrichelerTag = 1 To 31 'Vorlöschen
-                FSAnlage.Tagesertrag(VerstrichelerTag) = 0
+            For Tag = 1 To 31 'Vorlöschen
+                FSAnlage.Tagesertrag(Tag) = 0
             Next
 
             FSAnlage.Tagesertrag = readFileToArray("FS_" & pcID & FileEnde, 32, 0, 3)
 
             'Tageserträge des Monats übernehmen
-            For Each Line2f In TagesausgabeList
-                CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
+            For Each CurrentLine In TagesausgabeList
+                CurrentEntry = CurrentLine.Split({";"c, "."c, "|"c})
                 'CurrentEntry: 0 = Tag; 1 = Monat; 2 = Jahr; 3 = Einspeisung
 
                 'Nur in den Monat schreiben
@@ -556,14 +551,14 @@ Tag; Monat; Jahr; Stunde; Minute; Leistung in W
             Next
 
             'Datenfile2 Schreiben, erst wenn alle Einträge gelesen sind:
-            For Each Line2f In TagesausgabeList
-                CurrentEntry = Line2f.Split({";"c, "."c, "|"c})
+            For Each CurrentLine In TagesausgabeList
+                CurrentEntry = CurrentLine.Split({";"c, "."c, "|"c})
 
                 'Nur in den Monat schreiben
                 If Val(CurrentEntry(1)) = Val(monthBox.Text) And Val(CurrentEntry(2)) + 2000 = Val(yearBox.Text) Then
                     'Datenfile2-Name:
-                    Line3f = "FS_" & pcID & "_20" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
-                    Dim FileName As String = saveLocation.Text & Line3f
+                    Dateiname = "FS_" & pcID & "_20" & CurrentEntry(2).Trim() & "_" & CInt(CurrentEntry(1)) & "_0_t.txt"
+                    Dim FileName As String = saveLocation.Text & Dateiname
                     Dim xElement As XElement = <a><![CDATA[Home
 Solaranlage
 --------------------------------------------------------------------------------------------------------
@@ -576,15 +571,15 @@ Tag; Monat; Jahr; Einspeisung in kWh
             Next
 
             'Daten in CSV-Tagesdatenfile2 schreiben
-            Dim tempfile(4) As String
+            Dim Felder(4) As String
             For i = 1 To Date.DaysInMonth(CInt(Val(yearBox.Text)), CInt(Val(monthBox.Text)))
                 'Datenfile2-Name:
-                Line3f = "FS_" & pcID & "_" & CInt(Val(yearBox.Text)) & "_" & CInt(Val(monthBox.Text)) & "_0_t.txt"
-                tempfile(0) = i.ToString
-                tempfile(1) = monthBox.Text
-                tempfile(2) = yearBox.Text
-                tempfile(3) = FSAnlage.Tagesertrag(i).ToString
-                File.AppendAllText(saveLocation.Text & Line3f, String.Join("; ", tempfile) & Environment.NewLine)
+                Dateiname = "FS_" & pcID & "_" & CInt(Val(yearBox.Text)) & "_" & CInt(Val(monthBox.Text)) & "_0_t.txt"
+                Felder(0) = i.ToString
+                Felder(1) = monthBox.Text
+                Felder(2) = yearBox.Text
+                Felder(3) = FSAnlage.Tagesertrag(i).ToString
+                File.AppendAllText(saveLocation.Text & Dateiname, String.Join("; ", Felder) & Environment.NewLine)
 
             Next
 
