@@ -91,9 +91,9 @@ Partial Public Class Form1
                 lvi(1) = Format(PV1.Tagesertrag(i1), "##0.0")
                 lvi(2) = Format(PV2.Tagesertrag(i1), "##0.0")
                 lvi(3) = Format(PV3.Tagesertrag(i1), "##0.0")
-                lvi(4) = Stri_wag(f1(0))
-                lvi(5) = Stri_wag(f1(1))
-                lvi(6) = Stri_wag(f1(2))
+                lvi(4) = Ertragstext(f1(0))
+                lvi(5) = Ertragstext(f1(1))
+                lvi(6) = Ertragstext(f1(2))
                 lvi(7) = f5.ToString("###")
                 dayList.Items.Add(New ListViewItem(lvi))
             Next
@@ -106,9 +106,9 @@ Partial Public Class Form1
             lvi(1) = Format(Summe(0), "####")
             lvi(2) = Format(Summe(1), "####")
             lvi(3) = Format(Summe(2), "####")
-            lvi(4) = Stri_wag(Summe(0) / PV1.Anlagenleistung)
-            lvi(5) = Stri_wag(Summe(1) / PV2.Anlagenleistung)
-            lvi(6) = Stri_wag(Summe(2) / PV3.Anlagenleistung)
+            lvi(4) = Ertragstext(Summe(0) / PV1.Anlagenleistung)
+            lvi(5) = Ertragstext(Summe(1) / PV2.Anlagenleistung)
+            lvi(6) = Ertragstext(Summe(2) / PV3.Anlagenleistung)
             lvi(7) = f5.ToString("###")
             dayList.Items.Add(New ListViewItem(lvi))
             dayList.EndUpdate()
@@ -155,21 +155,17 @@ Partial Public Class Form1
             monthList.Items.Clear()
 
             ' monthchart initialisieren
-            Dim Item(15) As ListViewItem, item0, item1, item2, item13, item13b, item14, item15 As ListViewItem,
+            Dim Item(15) As ListViewItem,
                 lvi(7) As String
-            Dim dummy1 As String, f1(11) As Double, f4 As Double, f5 As Double, f6 As Double,
+            Dim Monatstext As String, f1(11) As Double, f4 As Double, f5 As Double, f6 As Double,
                 f7 As Double, f8 As Double, f9 As Double,
                 Jahresertragssumme1 As Double, Jahresertragssumme2 As Double, Jahresertragssumme3 As Double,
-                Jahresertrag1 As Double, Jahresertrag2 As Double, Jahresertrag3 As Double,
                 JahresertragrollierterVormonat1 As String, JahresertragrollierterVormonat2 As String,
                 JahresertragrollierterVormonat3 As String
 
             Jahresertragssumme1 = 0
             Jahresertragssumme2 = 0
             Jahresertragssumme3 = 0
-            Jahresertrag1 = 0
-            Jahresertrag2 = 0
-            Jahresertrag3 = 0
             f4 = 0
             f5 = 0
             f6 = 0
@@ -231,9 +227,9 @@ Partial Public Class Form1
 
                 ' Two leading spaces keep single-digit months aligned with two-digit ones.
                 If Monat < 10 Then
-                    dummy1 = "  " + Monat.ToString
+                    Monatstext = "  " + Monat.ToString
                 Else
-                    dummy1 = Monat.ToString
+                    Monatstext = Monat.ToString
                 End If
                 ' Months with practically no yield yet add their verteil percentage. The
                 ' projection below counts them as if they reach the target.
@@ -253,16 +249,15 @@ Partial Public Class Form1
                 f6 = (f1(1) / (PV2.Jahressollertrag * verteil(i1) / 100)) * 100
                 f7 = (f1(2) / (PV3.Jahressollertrag * verteil(i1) / 100)) * 100
                 'Werte zum Anzeigen in Liste vorbereiten
-                lvi(0) = dummy1
+                lvi(0) = Monatstext
                 lvi(1) = Format((PV1.Monatsertrag(Monat)), "####")
                 lvi(2) = Format((PV2.Monatsertrag(Monat)), "####")
                 lvi(3) = Format((PV3.Monatsertrag(Monat)), "####")
-                lvi(4) = Stri_wag(f1(0))
-                lvi(5) = Stri_wag(f1(1))
-                lvi(6) = Stri_wag(f1(2))
+                lvi(4) = Ertragstext(f1(0))
+                lvi(5) = Ertragstext(f1(1))
+                lvi(6) = Ertragstext(f1(2))
                 lvi(7) = f5.ToString("###")
-                item0 = New ListViewItem(lvi)
-                Item(i1) = item0
+                Item(i1) = New ListViewItem(lvi)
             Next
 
             ' Jahressumme Ertrag1
@@ -278,13 +273,11 @@ Partial Public Class Form1
             lvi(1) = Format((Jahresertragssumme1), "####")
             lvi(2) = Format((Jahresertragssumme2), "####")
             lvi(3) = Format((Jahresertragssumme3), "####")
-            lvi(4) = Stri_wag(f1(0))
-            lvi(5) = Stri_wag(f1(1))
-            lvi(6) = Stri_wag(f1(2))
+            lvi(4) = Ertragstext(f1(0))
+            lvi(5) = Ertragstext(f1(1))
+            lvi(6) = Ertragstext(f1(2))
             lvi(7) = (f5).ToString("###")
-            item13b = New ListViewItem(lvi)
-
-            Item(12) = item13b
+            Item(12) = New ListViewItem(lvi)
 
             ' Jahreshochrechnung
             f5 = (f1(0) / PV1.Jahressollertrag) * 100 + f8 + verteil(CInt(monthBox.Text) - 1) * (DateTime.DaysInMonth(PV1.Aktualisierungsstand.Year, PV1.Aktualisierungsstand.Month) - PV1.Aktualisierungsstand.Day) / DateTime.DaysInMonth(PV1.Aktualisierungsstand.Year, PV1.Aktualisierungsstand.Month)
@@ -302,9 +295,7 @@ Partial Public Class Form1
             lvi(7) = (f5).ToString("###")
 
 
-            item13 = New ListViewItem(lvi)
-
-            Item(13) = item13
+            Item(13) = New ListViewItem(lvi)
 
             ' Jahreshochrechnung cumuliert
             f5 = f5 * PV1.Jahressollertrag / 100
@@ -321,9 +312,7 @@ Partial Public Class Form1
             lvi(7) = (f5).ToString("###")
 
 
-            item14 = New ListViewItem(lvi)
-
-            Item(14) = item14
+            Item(14) = New ListViewItem(lvi)
             ' Ende Jahreshochrechnung
             ' Beginn rollierender Jahresertrag
             JahresertragrollierterVormonat1 = "unbek."
@@ -414,8 +403,7 @@ Partial Public Class Form1
             ' Only the first plant's rolling sum is shown.
             lvi(7) = JahresertragrollierterVormonat1
 
-            item15 = New ListViewItem(lvi)
-            Item(15) = item15
+            Item(15) = New ListViewItem(lvi)
 
 
             ' Row order fixes the indices used below: 0–11 months, 12 Summe, 13 and 14 projection,
@@ -499,21 +487,21 @@ Partial Public Class Form1
     ''' <summary>
     ''' Values below 0.05 are shown blank and treated as no data; otherwise two decimals.
     ''' </summary>
-    Private Function Stri_wag(ByVal f As Double) As String
+    Private Function Ertragstext(ByVal f As Double) As String
         If f < 0.05 Then
-            Stri_wag = " "
+            Ertragstext = " "
         Else
-            Stri_wag = Format(f, "##0.00")
+            Ertragstext = Format(f, "##0.00")
         End If
     End Function
 
     Private Sub Datenwerte_Jahr_EinlesenAusFile()
         Dim Dateiname As String
         'Monatsdatei öffnen
-        If yearBox.Text.ToString = "" Then
+        If yearBox.Text = "" Then
         Else
             ' File name pattern: PVL_<PVLogNummer>_<year>_0_0_m.txt.
-            Dateiname = "_" + yearBox.Text.ToString + "_0_0_m.txt"
+            Dateiname = "_" + yearBox.Text + "_0_0_m.txt"
             'Datei vom PC lesen -> oder auch nicht
             'Abfrage Datei vorhanden Falls Datei nicht da wird ein Fehler generiert
             Try
@@ -537,7 +525,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub Datenwerte_Monat_EinlesenAusFile()
         Dim Dateiname As String
-        Dateiname = "_" + yearBox.Text.ToString + "_" + monthBox.Text.ToString + "_0_t.txt"
+        Dateiname = "_" + yearBox.Text + "_" + monthBox.Text + "_0_t.txt"
         PV1.Tagesertrag = readFileToArray(If(CB_L1PVLogEinlesen.Checked, "PVL_", "FS_") & PV1.PVLogNummer & Dateiname, 32, 0, 3)
         PV2.Tagesertrag = readFileToArray("FS_" & PV2.PVLogNummer & Dateiname, 32, 0, 3)
         PV3.Tagesertrag = readFileToArray("FS_" & PV3.PVLogNummer & Dateiname, 32, 0, 3)
