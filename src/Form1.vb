@@ -71,7 +71,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub refreshButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles refreshButton.Click
         If WebStatus = "Idle" Then
-            WebStatus = "Photon"
+            WebStatus = "Tageswerte"
             Status = "Datenabruf. Bitte warten."
             statusBox.Text = Status
             ' Repaints the status box now, because the downloads below run on the UI thread and
